@@ -1,6 +1,6 @@
 Imports System.Windows.Forms
 
-Module GeneralFunctions
+Public Module GeneralFunctions
 
     ''' <summary>
     ''' The wait keeps pumping window messages, so the screen stays live and event handlers can run

@@ -893,7 +893,7 @@ Public Class InfinityDef
                     ' Each driver gets the port index x (0-3) and the matching driver type.
                     ' Serial_Instrument and None create no child object.
                     If Configuration.PortData(x).Instrument = InstrumentTypes.Stirrer_JKEM Then
-                        Stirrer = New InstrumentDrivers.StirrerDef(Me, x, InstrumentDrivers.StirrerDef.StirrerTypes.JKEM)
+                        Stirrer = New InstrumentDrivers.StirrerDef(Me, x, InstrumentDrivers.StirrerDef.StirrerTypes.RALNOLIO)
                     ElseIf Configuration.PortData(x).Instrument = InstrumentTypes.Stirrer_Heidolph Then
                         Stirrer = New InstrumentDrivers.StirrerDef(Me, x, InstrumentDrivers.StirrerDef.StirrerTypes.Heidolph)
                     ElseIf Configuration.PortData(x).Instrument = InstrumentTypes.Stirrer_Baldor Then
@@ -1079,7 +1079,7 @@ Public Class InfinityDef
             End If
             'Create pseudo instruments that can be built into the Infinity
             Chiller = New InstrumentDrivers.ChillerDef(Me, 1, InstrumentDrivers.ChillerDef.ChillerTypes.PolyScience)
-            Stirrer = New InstrumentDrivers.StirrerDef(Me, 2, InstrumentDrivers.StirrerDef.StirrerTypes.JKEM)
+            Stirrer = New InstrumentDrivers.StirrerDef(Me, 2, InstrumentDrivers.StirrerDef.StirrerTypes.RALNOLIO)
             Balance = New InstrumentDrivers.BalanceDef(Me, 3)
             MySerialNumber = "00000"
             ReadInfinityConfiguration = False
