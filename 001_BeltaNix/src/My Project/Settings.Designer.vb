@@ -20,6 +20,16 @@ Namespace My
             End Get
         End Property
 
+        ''' <summary>
+        ''' Mono saves a setting that was never set as an empty value, so each one is set to itself first.
+        ''' </summary>
+        Public Overrides Sub Save()
+            For Each Setting As Global.System.Configuration.SettingsProperty In Properties
+                Me(Setting.Name) = Me(Setting.Name)
+            Next
+            MyBase.Save()
+        End Sub
+
         <Global.System.Configuration.UserScopedSettingAttribute(),
          Global.System.Configuration.DefaultSettingValueAttribute("COM1")>
         Public Property InfinityPortName() As String
