@@ -24,6 +24,7 @@ Public Module InstrumentDrivers
             PolyScience = 1
             Huber = 2
             Lauda = 3
+            None = 4
         End Enum
         Public Enum PowerStates
             _ON = 0
@@ -1318,6 +1319,7 @@ Public Module InstrumentDrivers
             Dart = 6
             Caframo1540 = 7
             ChemGlass_2033 = 8
+            None = 9
         End Enum
         ''' <summary>
         ''' Selects which fixed frame SendAceCommand builds. The method's return value is 1 or 0 for

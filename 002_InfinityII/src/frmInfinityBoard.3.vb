@@ -28,19 +28,19 @@ Partial Public Class frmInfinityBoard
                 dgvADC.Rows(i).Cells(0).Value = "CJC"
             ElseIf MyInf.Configuration.ADCData(i).SensorName = InfinityDef.InputTypes.CurrentInput Then
                 dgvADC.Rows(i).Cells(0).Value = "Current Input"
-            ElseIf MyInf.Configuration.ADCData(i).SensorName = InfinityDef.InputTypes.DVR1000 Then
+            ElseIf MyInf.Configuration.ADCData(i).SensorName = InfinityDef.InputTypes.DVR_1000 Then
                 dgvADC.Rows(i).Cells(0).Value = "DVR-1000"
-            ElseIf MyInf.Configuration.ADCData(i).SensorName = InfinityDef.InputTypes.NoSensor Then
+            ElseIf MyInf.Configuration.ADCData(i).SensorName = InfinityDef.InputTypes.None Then
                 dgvADC.Rows(i).Cells(0).Value = "None"
-            ElseIf MyInf.Configuration.ADCData(i).SensorName = InfinityDef.InputTypes.pHProbe Then
+            ElseIf MyInf.Configuration.ADCData(i).SensorName = InfinityDef.InputTypes.pH_Probe Then
                 dgvADC.Rows(i).Cells(0).Value = "pH Probe"
-            ElseIf MyInf.Configuration.ADCData(i).SensorName = InfinityDef.InputTypes.PressureTransducer Then
+            ElseIf MyInf.Configuration.ADCData(i).SensorName = InfinityDef.InputTypes.Pressure_Xducer Then
                 dgvADC.Rows(i).Cells(0).Value = "Pressure Xducer"
-            ElseIf MyInf.Configuration.ADCData(i).SensorName = InfinityDef.InputTypes.TypeJ Then
+            ElseIf MyInf.Configuration.ADCData(i).SensorName = InfinityDef.InputTypes.TC_Type_J Then
                 dgvADC.Rows(i).Cells(0).Value = "TC, Type J"
-            ElseIf MyInf.Configuration.ADCData(i).SensorName = InfinityDef.InputTypes.TypeK Then
+            ElseIf MyInf.Configuration.ADCData(i).SensorName = InfinityDef.InputTypes.TC_Type_K Then
                 dgvADC.Rows(i).Cells(0).Value = "TC, Type K"
-            ElseIf MyInf.Configuration.ADCData(i).SensorName = InfinityDef.InputTypes.TypeT Then
+            ElseIf MyInf.Configuration.ADCData(i).SensorName = InfinityDef.InputTypes.TC_Type_T Then
                 dgvADC.Rows(i).Cells(0).Value = "TC, Type T"
             ElseIf MyInf.Configuration.ADCData(i).SensorName = InfinityDef.InputTypes.VoltageInput Then
                 dgvADC.Rows(i).Cells(0).Value = "Voltage Input"
@@ -94,7 +94,7 @@ Partial Public Class frmInfinityBoard
             If i = 3 Then
                 dgvPorts.Rows(i).Cells(2).Value = "Inf, Port 0"
             End If
-            If MyInf.Configuration.PortData(i).Instrument = InfinityDef.InstrumentTypes.Balance Then
+            If MyInf.Configuration.PortData(i).Instrument = InfinityDef.InstrumentTypes.Balance_Mettler Then
                 dgvPorts.Rows(i).Cells(0).Value = "Mettler Balance"
                 ' A stored port name that contains "COM" is shown as USB. Any other name is
                 ' written into the cell as it is, so it must be one of the items added above for
@@ -104,14 +104,14 @@ Partial Public Class frmInfinityBoard
                 Else
                     dgvPorts.Rows(i).Cells(2).Value = MyInf.Balance.CommPortName
                 End If
-            ElseIf MyInf.Configuration.PortData(i).Instrument = InfinityDef.InstrumentTypes.Chiller Then
+            ElseIf MyInf.Configuration.PortData(i).Instrument = InfinityDef.InstrumentTypes.Chiller_Julabo Then
                 dgvPorts.Rows(i).Cells(0).Value = "Julabo Chiller"
                 If MyInf.Chiller.CommPortName.Contains("COM") Then
                     dgvPorts.Rows(i).Cells(2).Value = "USB"
                 Else
                     dgvPorts.Rows(i).Cells(2).Value = MyInf.Chiller.CommPortName
                 End If
-            ElseIf MyInf.Configuration.PortData(i).Instrument = InfinityDef.InstrumentTypes.Haake_Phoenix_Chiller Then
+            ElseIf MyInf.Configuration.PortData(i).Instrument = InfinityDef.InstrumentTypes.Chiller_Lauda Then
                 ' The instrument type names in the code differ from the display text chosen here.
                 ' Later logic only uses the stored enum, not this text.
                 dgvPorts.Rows(i).Cells(0).Value = "Lauda Chiller"
@@ -120,14 +120,14 @@ Partial Public Class frmInfinityBoard
                 Else
                     dgvPorts.Rows(i).Cells(2).Value = MyInf.Chiller.CommPortName
                 End If
-            ElseIf MyInf.Configuration.PortData(i).Instrument = InfinityDef.InstrumentTypes.PolyScience_Chiller Then
+            ElseIf MyInf.Configuration.PortData(i).Instrument = InfinityDef.InstrumentTypes.Chiller_Polyscience Then
                 dgvPorts.Rows(i).Cells(0).Value = "PolyScience Chiller"
                 If MyInf.Chiller.CommPortName.Contains("COM") Then
                     dgvPorts.Rows(i).Cells(2).Value = "USB"
                 Else
                     dgvPorts.Rows(i).Cells(2).Value = MyInf.Chiller.CommPortName
                 End If
-            ElseIf MyInf.Configuration.PortData(i).Instrument = InfinityDef.InstrumentTypes.Huber_Chiller Then
+            ElseIf MyInf.Configuration.PortData(i).Instrument = InfinityDef.InstrumentTypes.Chiller_Huber Then
                 dgvPorts.Rows(i).Cells(0).Value = "Huber Chiller"
                 If MyInf.Chiller.CommPortName.Contains("COM") Then
                     dgvPorts.Rows(i).Cells(2).Value = "USB"
@@ -136,56 +136,56 @@ Partial Public Class frmInfinityBoard
                 End If
             ElseIf MyInf.Configuration.PortData(i).Instrument = InfinityDef.InstrumentTypes.None Then
                 dgvPorts.Rows(i).Cells(0).Value = "None"
-            ElseIf MyInf.Configuration.PortData(i).Instrument = InfinityDef.InstrumentTypes.Baldor_Stirrer Then
-                dgvPorts.Rows(i).Cells(0).Value = "Baldor VS1MX Stirrer"
+            ElseIf MyInf.Configuration.PortData(i).Instrument = InfinityDef.InstrumentTypes.Stirrer_Baldor Then
+                dgvPorts.Rows(i).Cells(0).Value = "Baldor VS 1 MX Stirrer"
                 If MyInf.Stirrer.CommPortName.Contains("COM") Then
                     dgvPorts.Rows(i).Cells(2).Value = "USB"
                 Else
                     dgvPorts.Rows(i).Cells(2).Value = MyInf.Stirrer.CommPortName
                 End If
-            ElseIf MyInf.Configuration.PortData(i).Instrument = InfinityDef.InstrumentTypes.Heidolph_Stirrer Then
+            ElseIf MyInf.Configuration.PortData(i).Instrument = InfinityDef.InstrumentTypes.Stirrer_Heidolph Then
                 dgvPorts.Rows(i).Cells(0).Value = "Heidolph Stirrer"
                 If MyInf.Stirrer.CommPortName.Contains("COM") Then
                     dgvPorts.Rows(i).Cells(2).Value = "USB"
                 Else
                     dgvPorts.Rows(i).Cells(2).Value = MyInf.Stirrer.CommPortName
                 End If
-            ElseIf MyInf.Configuration.PortData(i).Instrument = InfinityDef.InstrumentTypes.J_KEM_OHS_Stirrer Then
-                dgvPorts.Rows(i).Cells(0).Value = "RALNOLIO OHS Stirrer"
+            ElseIf MyInf.Configuration.PortData(i).Instrument = InfinityDef.InstrumentTypes.Stirrer_JKEM Then
+                dgvPorts.Rows(i).Cells(0).Value = "J-GARLENOR OHS Stirrer"
                 If MyInf.Stirrer.CommPortName.Contains("COM") Then
                     dgvPorts.Rows(i).Cells(2).Value = "USB"
                 Else
                     dgvPorts.Rows(i).Cells(2).Value = MyInf.Stirrer.CommPortName
                 End If
-            ElseIf MyInf.Configuration.PortData(i).Instrument = InfinityDef.InstrumentTypes.New_Dart_Stirrer Then
+            ElseIf MyInf.Configuration.PortData(i).Instrument = InfinityDef.InstrumentTypes.Stirrer_Dart Then
                 dgvPorts.Rows(i).Cells(0).Value = "Dart Stirrer"
                 If MyInf.Stirrer.CommPortName.Contains("COM") Then
                     dgvPorts.Rows(i).Cells(2).Value = "USB"
                 Else
                     dgvPorts.Rows(i).Cells(2).Value = MyInf.Stirrer.CommPortName
                 End If
-            ElseIf MyInf.Configuration.PortData(i).Instrument = InfinityDef.InstrumentTypes.ChemGlass_Stirrer Then
+            ElseIf MyInf.Configuration.PortData(i).Instrument = InfinityDef.InstrumentTypes.Stirrer_ChemGlass Then
                 dgvPorts.Rows(i).Cells(0).Value = "ChemGlass Stirrer"
                 If MyInf.Stirrer.CommPortName.Contains("COM") Then
                     dgvPorts.Rows(i).Cells(2).Value = "USB"
                 Else
                     dgvPorts.Rows(i).Cells(2).Value = MyInf.Stirrer.CommPortName
                 End If
-            ElseIf MyInf.Configuration.PortData(i).Instrument = InfinityDef.InstrumentTypes.AceGlass_Stirrer Then
+            ElseIf MyInf.Configuration.PortData(i).Instrument = InfinityDef.InstrumentTypes.Stirrer_AceGlass Then
                 dgvPorts.Rows(i).Cells(0).Value = "AceGlass Stirrer"
                 If MyInf.Stirrer.CommPortName.Contains("COM") Then
                     dgvPorts.Rows(i).Cells(2).Value = "USB"
                 Else
                     dgvPorts.Rows(i).Cells(2).Value = MyInf.Stirrer.CommPortName
                 End If
-            ElseIf MyInf.Configuration.PortData(i).Instrument = InfinityDef.InstrumentTypes.IKA_Eurostar_60_Stirrer Then
+            ElseIf MyInf.Configuration.PortData(i).Instrument = InfinityDef.InstrumentTypes.Stirrer_IKA Then
                 dgvPorts.Rows(i).Cells(0).Value = "IKA OHS Stirrer"
                 If MyInf.Stirrer.CommPortName.Contains("COM") Then
                     dgvPorts.Rows(i).Cells(2).Value = "USB"
                 Else
                     dgvPorts.Rows(i).Cells(2).Value = MyInf.Stirrer.CommPortName
                 End If
-            ElseIf MyInf.Configuration.PortData(i).Instrument = InfinityDef.InstrumentTypes.SerialInstrument Then
+            ElseIf MyInf.Configuration.PortData(i).Instrument = InfinityDef.InstrumentTypes.Serial_Instrument Then
                 ' A generic serial instrument shows its type but keeps the default port choice,
                 ' because it has no port name of its own.
                 dgvPorts.Rows(i).Cells(0).Value = "Serial Instrument"
@@ -241,7 +241,7 @@ Partial Public Class frmInfinityBoard
                 Case 3
                     MyInf.Configuration.PWMData(0).Frequency = "19.68 kHz"
                 Case 4
-                    MyInf.Configuration.PWMData(0).Frequency = "30.06 kHz"
+                    MyInf.Configuration.PWMData(0).Frequency = "39.06 kHz"
             End Select
         End If
 
@@ -423,11 +423,11 @@ Partial Public Class frmInfinityBoard
         If dgvADC.Rows(fastchannel).Cells(0).Value.ToString = "CJC" Then
             Call Calibrate_CJC()
         ElseIf dgvADC.Rows(fastchannel).Cells(0).Value.ToString = "TC, Type T" Then
-            Call CalibrateTC(fastchannel, element, ThermocoupleDef.TC_Type.T)
+            Call CalibrateTC(fastchannel, element, ThermocoupleDef.TC_Type.Type_T)
         ElseIf dgvADC.Rows(fastchannel).Cells(0).Value.ToString = "TC, Type J" Then
-            Call CalibrateTC(fastchannel, element, ThermocoupleDef.TC_Type.j)
+            Call CalibrateTC(fastchannel, element, ThermocoupleDef.TC_Type.Type_J)
         ElseIf dgvADC.Rows(fastchannel).Cells(0).Value.ToString = "TC, Type K" Then
-            Call CalibrateTC(fastchannel, element, ThermocoupleDef.TC_Type.K)
+            Call CalibrateTC(fastchannel, element, ThermocoupleDef.TC_Type.Type_K)
         ElseIf dgvADC.Rows(fastchannel).Cells(0).Value.ToString = "pH Probe" Then
             Call CalibratepHProbe(fastchannel, element)
         ElseIf dgvADC.Rows(fastchannel).Cells(0).Value.ToString = "Pressure Xducer" Then

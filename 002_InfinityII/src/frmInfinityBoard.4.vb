@@ -33,11 +33,11 @@ Partial Public Class frmInfinityBoard
         pnlTCCalibrate.BringToFront()
         pnlTCCalibrate.Visible = True
 
-        If MyInf.Thermocouple(element).ThermocoupleType = BeltaNix.ThermocoupleDef.TC_Type.TypeT Then
+        If MyInf.Thermocouple(element).ThermocoupleType = BeltaNix.ThermocoupleDef.TC_Type.Type_T Then
             rdoCalibrateTcTypeT.Checked = True
-        ElseIf MyInf.Thermocouple(element).ThermocoupleType = BeltaNix.ThermocoupleDef.TC_Type.TypeJ Then
+        ElseIf MyInf.Thermocouple(element).ThermocoupleType = BeltaNix.ThermocoupleDef.TC_Type.Type_J Then
             rdoCalibrateTcTypeJ.Checked = True
-        ElseIf MyInf.Thermocouple(element).ThermocoupleType = BeltaNix.ThermocoupleDef.TC_Type.TypeK Then
+        ElseIf MyInf.Thermocouple(element).ThermocoupleType = BeltaNix.ThermocoupleDef.TC_Type.Type_K Then
             rdoCalibrateTcTypeK.Checked = True
         End If
 
@@ -461,8 +461,115 @@ Partial Public Class frmInfinityBoard
         SaveConfiguration()
         gbxCalibrateVoltage.Visible = False
     End Sub
+    ''' <summary>
+    ''' One-point RTD calibration against a reference resistor connected in place of the RTD. The
+    ''' resistor's temperature on the RTD curve, (R - 1000) / 3.851, less the averaged reading taken
+    ''' without an offset, becomes the channel's ZeroOffset, stored at once with
+    ''' WriteCalibrationData. The sensed temperature then shows until Exit.
+    ''' </summary>
     Public Sub CalibrateRTD(fastChannel As Integer, element As Integer)
+        Dim temperature As Double
+        Dim count As Integer
 
+        gbxCalibrateRTD.Location = New Point(16, 100)
+        gbxCalibrateRTD.Size = New Size(372, 152)
+        lblInstruction.Text = "Instruction 1:  Connect the reference resistor in place of the RTD, enter its resistance in ohms, then click the Read button."
+        btnCalibrateRTD.Text = "Read"
+        gbxCalibrateRTD.BringToFront()
+        gbxCalibrateRTD.Visible = True
+
+        Do 'Ask user to enter the resistance of the reference resistor
+            Do Until ContinueStep = True
+                Application.DoEvents()
+            Loop
+            ContinueStep = False
+            If GeneralCode.IsDouble(txbCalibrateRTD.Text, 0.001, Double.MaxValue) = True Then Exit Do
+            MessageBox.Show("You must enter the resistance of the reference resistor in ohms.", "Missing Information", MessageBoxButtons.OK, MessageBoxIcon.Stop, MessageBoxDefaultButton.Button1)
+        Loop
+
+        btnCalibrateRTD.Visible = False
+        Application.DoEvents()
+        MyInf.Configuration.ADCData(fastChannel).ZeroOffset = 0.0
+        temperature = 0.0
+        For count = 0 To 63
+            temperature = temperature + MyInf.RTD(element).GetTemperature()
+        Next
+        MyInf.Configuration.ADCData(fastChannel).ZeroOffset = (CDbl(txbCalibrateRTD.Text) - 1000.0) / 3.851 - temperature / 64
+        MyInf.WriteCalibrationData(fastChannel)
+
+        btnCalibrateRTD.Text = "Exit"
+        btnCalibrateRTD.Visible = True
+        lblInstruction.Text = "Calibration storred.  To exit, click the Exit button."
+        Do Until ContinueStep = True
+            txbCalibrateRTDTemp.Text = Format(MyInf.RTD(element).GetTemperature(), "0.00")
+            GeneralCode.DelayMS(100)
+        Loop
+        ContinueStep = False
+        gbxCalibrateRTD.Visible = False
+    End Sub
+
+    ''' <summary>
+    ''' Two-point calibration of the DVR-1000's transducer, which the board keeps itself: the low
+    ''' point, then the high point, each in absolute PSI (a gage entry is taken from 1 Atm). The
+    ''' range, the hysteresis and the ATM-is-zero choice are stored with the configuration. The
+    ''' calibrated pressure then shows until Exit.
+    ''' </summary>
+    Public Sub CalibrateDVR()
+        Dim atm As Double = 0.0
+
+        gbxCalibrateDVR.Location = New Point(16, 100)
+        gbxCalibrateDVR.Size = New Size(632, 248)
+        lblInstruction.Text = "Instruction 1:  Enter the pressure range and the transducer type, and apply a pressure close to the Minimum." & vbCrLf & "When the pressure stabilizes, enter the actual pressure, then click the Read button."
+        btnCalibrateDVRRead.Text = "Read"
+        txbCalibrateDVRHysteresis.Text = Format(MyInf.DVR.GetHysteresis(), "0.00")
+        If MyInf.Configuration.DVRData.SetATMtoZero Then rdoATMisZeroYes.Checked = True
+        gbxCalibrateDVR.BringToFront()
+        gbxCalibrateDVR.Visible = True
+
+        Do 'Ask user to enter the range and the low pressure
+            Do Until ContinueStep = True
+                Application.DoEvents()
+            Loop
+            ContinueStep = False
+            If GeneralCode.IsDouble(txbCalibrateDVRMin.Text) And GeneralCode.IsDouble(txbCalibrateDVRMax.Text) And GeneralCode.IsDouble(txbCalibrateDVRValue.Text) Then Exit Do
+            MessageBox.Show("You must enter the pressure range and the actual pressure in PSI.", "Missing Information", MessageBoxButtons.OK, MessageBoxIcon.Stop, MessageBoxDefaultButton.Button1)
+        Loop
+        If rdoCalibrateDVRGage.Checked Then atm = 14.695951182
+        btnCalibrateDVRRead.Visible = False
+        Application.DoEvents()
+        MyInf.DVR.CalibrateAtLowPressure(CDbl(txbCalibrateDVRValue.Text) + atm)
+
+        lblInstruction.Text = "Instruction 2:  Apply a pressure close to the Maximum.    When the pressure stabilizes, enter the actual pressure, then click the Read button."
+        btnCalibrateDVRRead.Visible = True
+        Do 'Ask user to enter the high pressure
+            Do Until ContinueStep = True
+                Application.DoEvents()
+            Loop
+            ContinueStep = False
+            If GeneralCode.IsDouble(txbCalibrateDVRValue.Text) And GeneralCode.IsDouble(txbCalibrateDVRHysteresis.Text, 0.0, 6.5) Then Exit Do
+            MessageBox.Show("You must enter the actual pressure in PSI, and a hysteresis from 0 to 6.5 PSI.", "Missing Information", MessageBoxButtons.OK, MessageBoxIcon.Stop, MessageBoxDefaultButton.Button1)
+        Loop
+        btnCalibrateDVRRead.Visible = False
+        Application.DoEvents()
+        MyInf.DVR.CalibrateAtHighPressure(CDbl(txbCalibrateDVRValue.Text) + atm)
+        MyInf.DVR.SetHysteresis(CDbl(txbCalibrateDVRHysteresis.Text))
+        MyInf.Configuration.ADCData(8).SensorMinimum = CDbl(txbCalibrateDVRMin.Text)
+        MyInf.Configuration.ADCData(8).SensorMaximum = CDbl(txbCalibrateDVRMax.Text)
+        MyInf.DVR.SetATMtoZero = rdoATMisZeroYes.Checked
+        MyInf.Configuration.DVRData.SetATMtoZero = rdoATMisZeroYes.Checked
+        mnuSetATMtoZero.Checked = rdoATMisZeroYes.Checked
+
+        btnCalibrateDVRRead.Text = "Exit"
+        btnCalibrateDVRRead.Visible = True
+        lblInstruction.Text = "Calibration storred.  To exit, click the Exit button."
+        ' The board reads gauge PSI; it is shown the way the pressures were entered.
+        Do Until ContinueStep = True
+            txbCalibrateDVRValue.Text = Format(MyInf.DVR.GetPressure() + 14.695951182 - atm, "0.000")
+            GeneralCode.DelayMS(100)
+        Loop
+        ContinueStep = False
+        SaveConfiguration()
+        gbxCalibrateDVR.Visible = False
     End Sub
     ''' <summary>
     ''' Two-point current calibration with the same linear model. The low point may be 0.0. The high

@@ -121,11 +121,11 @@ Partial Public Class frmInfinityBoard
                             dgvADC.Rows(8).Cells(11).Value = "Calibrate" ' Calibrate Command
                             Dim answer As String = InputBox("Enter Control Mode.  1= Pressure Only, 2=Vacuum Only, 3= Pressure && Vacuum.", "Control Mode", "2")
                             If answer = "1" Then
-                                MyInf.Configuration.DVRData.ControlMode = InfinityDef.DVRContolModes.Pressure
+                                MyInf.Configuration.DVRData.ControlMode = InfinityDef.DVRContolModes.PressureOnly
                             ElseIf answer = "3" Then
-                                MyInf.Configuration.DVRData.ControlMode = InfinityDef.DVRContolModes.Vacuum_and_Pressure
+                                MyInf.Configuration.DVRData.ControlMode = InfinityDef.DVRContolModes.VacuumAndPressure
                             Else
-                                MyInf.Configuration.DVRData.ControlMode = InfinityDef.DVRContolModes.Vacuum
+                                MyInf.Configuration.DVRData.ControlMode = InfinityDef.DVRContolModes.VacuumOnly
                             End If
                             lsbPWM.SelectedIndex = 2     'Set the PWM to 1 Khz
                         End If
@@ -157,7 +157,7 @@ Partial Public Class frmInfinityBoard
     Private Sub cbxOutputs_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cbxOutputs.SelectedIndexChanged
 
         RemoveHandler rdoDigitalOutOn.CheckedChanged, AddressOf rdoDigitalOutOn_CheckedChanged
-        If MyInf.OutputStatus(cbxOutputs.SelectedIndex + 1) = InfinityDef.OutputStates.on Then
+        If MyInf.OutputStatus(cbxOutputs.SelectedIndex + 1) = InfinityDef.OutputStates.Energized Then
             rdoDigitalOutOn.Checked = True
         Else
             rdoDigitalOutOff.Checked = True
@@ -177,9 +177,9 @@ Partial Public Class frmInfinityBoard
         Dim Selection As Integer = cbxOutputs.SelectedIndex + 1
 
         If rdoDigitalOutOn.Checked Then
-            MyInf.SetDigitalOutput(Selection, InfinityDef.OutputStates.on)
+            MyInf.SetDigitalOutput(Selection, InfinityDef.OutputStates.Energized)
         Else
-            MyInf.SetDigitalOutput(Selection, InfinityDef.OutputStates.off)
+            MyInf.SetDigitalOutput(Selection, InfinityDef.OutputStates.Deenergized)
         End If
 
     End Sub  ' rdoDigitalOutOn_CheckedChanged ' 
@@ -219,7 +219,7 @@ Partial Public Class frmInfinityBoard
             MessageBox.Show("You must enter a value of output voltage in teh range of 0.0 to 4.095 volts.", "Input Error", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
             Exit Sub
         End If
-        MyInf.SetDAC_Output(cbxAnalog.SelectedIndex + 1, VoltageCounts)
+        MyInf.SetDAC_Output(cbxAnalog.SelectedIndex, VoltageCounts)
 
     End Sub  ' btnSetVoltage_Click ' 
 
@@ -309,9 +309,9 @@ Partial Public Class frmInfinityBoard
     ' ************ The following items are related to the DVR-1000 Pressure Controller. *************
 
     Private Sub mnuShowDVRMode_Click(sender As Object, e As EventArgs) Handles mnuShowDVRMode.Click
-        If MyInf.DVR.ControlMode = BeltaNix.InfinityDef.DVRContolModes.Vacuum Then
+        If MyInf.DVR.ControlMode = BeltaNix.InfinityDef.DVRContolModes.VacuumOnly Then
             MessageBox.Show("Control mode is Vacuum output enabled." & vbCrLf & "Serial number is " & MyInf.SerialNumber, "Pressure Controller Configuration", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
-        ElseIf MyInf.DVR.ControlMode = BeltaNix.InfinityDef.DVRContolModes.Pressure Then
+        ElseIf MyInf.DVR.ControlMode = BeltaNix.InfinityDef.DVRContolModes.PressureOnly Then
             MessageBox.Show("Control mode is Pressure output enabled." & vbCrLf & "Serial number is " & MyInf.SerialNumber, "Pressure Controller Configuration", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
         Else
             MessageBox.Show("Control mode is Vacuum and Pressure outputs enabled." & vbCrLf & "Serial number is " & MyInf.SerialNumber, "Pressure Controller Configuration", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
@@ -322,14 +322,14 @@ Partial Public Class frmInfinityBoard
         Dim answer As String
         answer = InputBox("Enter operating mode.  1= Pressure only   2= Vacuum only    3= Vacuum and Pressure", "Software Configuration")
         If answer = "1" Then
-            MyInf.DVR.ControlMode = InfinityDef.DVRContolModes.Pressure
-            MyInf.Configuration.DVRData.ControlMode = InfinityDef.DVRContolModes.Pressure
+            MyInf.DVR.ControlMode = InfinityDef.DVRContolModes.PressureOnly
+            MyInf.Configuration.DVRData.ControlMode = InfinityDef.DVRContolModes.PressureOnly
         ElseIf answer = "2" Then
-            MyInf.DVR.ControlMode = InfinityDef.DVRContolModes.Vacuum
-            MyInf.Configuration.DVRData.ControlMode = InfinityDef.DVRContolModes.Vacuum
+            MyInf.DVR.ControlMode = InfinityDef.DVRContolModes.VacuumOnly
+            MyInf.Configuration.DVRData.ControlMode = InfinityDef.DVRContolModes.VacuumOnly
         Else
-            MyInf.DVR.ControlMode = InfinityDef.DVRContolModes.Vacuum_and_Pressure
-            MyInf.Configuration.DVRData.ControlMode = InfinityDef.DVRContolModes.Vacuum_and_Pressure
+            MyInf.DVR.ControlMode = InfinityDef.DVRContolModes.VacuumAndPressure
+            MyInf.Configuration.DVRData.ControlMode = InfinityDef.DVRContolModes.VacuumAndPressure
         End If
         SaveConfiguration()
     End Sub
@@ -348,14 +348,14 @@ Partial Public Class frmInfinityBoard
             Dim answer As String
             answer = InputBox("Enter operating mode.  1= Pressure only   2= Vacuum only    3= Vacuum and Pressure", "Software Configuration")
             If answer = "1" Then
-                MyInf.DVR.ControlMode = InfinityDef.DVRContolModes.Pressure
-                MyInf.Configuration.DVRData.ControlMode = InfinityDef.DVRContolModes.Pressure
+                MyInf.DVR.ControlMode = InfinityDef.DVRContolModes.PressureOnly
+                MyInf.Configuration.DVRData.ControlMode = InfinityDef.DVRContolModes.PressureOnly
             ElseIf answer = "2" Then
-                MyInf.DVR.ControlMode = InfinityDef.DVRContolModes.Vacuum
-                MyInf.Configuration.DVRData.ControlMode = InfinityDef.DVRContolModes.Vacuum
+                MyInf.DVR.ControlMode = InfinityDef.DVRContolModes.VacuumOnly
+                MyInf.Configuration.DVRData.ControlMode = InfinityDef.DVRContolModes.VacuumOnly
             Else
-                MyInf.DVR.ControlMode = InfinityDef.DVRContolModes.Vacuum_and_Pressure
-                MyInf.Configuration.DVRData.ControlMode = InfinityDef.DVRContolModes.Vacuum_and_Pressure
+                MyInf.DVR.ControlMode = InfinityDef.DVRContolModes.VacuumAndPressure
+                MyInf.Configuration.DVRData.ControlMode = InfinityDef.DVRContolModes.VacuumAndPressure
             End If
             SaveConfiguration()
         Else

@@ -114,16 +114,18 @@ Partial Public Class frmInfinityBoard
     End Sub
 
     ''' <summary>
-    ''' The menu check mark and DVR.SetATMtoZero are always set to the same value in each branch, so
-    ''' the check mark shows the setting last sent to the board.
+    ''' The menu check mark, DVR.SetATMtoZero and the configuration's flag are always set to the
+    ''' same value in each branch; the flag goes to the board with the next configuration save.
     ''' </summary>
     Private Sub mnuSetATMtoZero_Click(sender As Object, e As EventArgs)
         If mnuSetATMtoZero.Checked Then
             mnuSetATMtoZero.Checked = False
             MyInf.DVR.SetATMtoZero = False
+            MyInf.Configuration.DVRData.SetATMtoZero = False
         Else
             mnuSetATMtoZero.Checked = True
             MyInf.DVR.SetATMtoZero = True
+            MyInf.Configuration.DVRData.SetATMtoZero = True
         End If
     End Sub
 
@@ -462,7 +464,7 @@ Partial Public Class frmInfinityBoard
                 ' The reading is converted from PSI to mmHg and then 760 is added. A reading that
                 ' converts to 0 mmHg therefore shows as 760.0, and one that converts to -100 shows
                 ' as 660.0.
-                Val = MyInf.DVR.ConvertFromPSI(Val, InfinityDef.PressureUnits.mmHg) + 760
+                Val = MyInf.DVR.ConvertFromPSI(Val, InfinityDef.PressureUnits.Torr) + 760
                 txbDVRValue.Text = Format(Val, "0.0")
                 DelayMS(300)
             Loop

@@ -24,9 +24,22 @@ Public Class frmMain
         Infinity.Initialize()
         If Infinity.IsPresent Then
             lblBoard.Text = "Infinity board present on " & Infinity.CommPortName & ", serial number " & Infinity.SerialNumber
+            btnBoard.Enabled = True
+            ' The Customize screen sets up the pressure controller, which a DVR-1000 channel creates.
+            btnCustomize.Enabled = Infinity.DVR IsNot Nothing
         Else
             lblBoard.Text = "No Infinity board answered."
         End If
         Text = "Infinity II - " & UserName
+    End Sub
+
+    Private Sub btnBoard_Click(sender As Object, e As EventArgs) Handles btnBoard.Click
+        Using Board As New frmInfinityBoard(Infinity)
+            Board.ShowDialog(Me)
+        End Using
+    End Sub
+
+    Private Sub btnCustomize_Click(sender As Object, e As EventArgs) Handles btnCustomize.Click
+        frmCustomize.ShowDialog(Me)
     End Sub
 End Class
