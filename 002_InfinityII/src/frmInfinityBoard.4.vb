@@ -472,7 +472,7 @@ Partial Public Class frmInfinityBoard
         Dim count As Integer
 
         gbxCalibrateRTD.Location = New Point(16, 100)
-        gbxCalibrateRTD.Size = New Size(372, 152)
+        gbxCalibrateRTD.Size = New Size(440, 152)
         lblInstruction.Text = "Instruction 1:  Connect the reference resistor in place of the RTD, enter its resistance in ohms, then click the Read button."
         btnCalibrateRTD.Text = "Read"
         gbxCalibrateRTD.BringToFront()

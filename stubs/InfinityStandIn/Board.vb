@@ -21,12 +21,13 @@ Module Board
         Do
             Dim B = Port.ReadByte()
             If B < 0 Then Exit Do
-            If B = 13 Then
+            If B = 13 And Not Line.ToString.StartsWith(">>") Then
                 Reply(Answer(Line.ToString) & vbCr)
                 Line.Clear()
             Else
                 Line.Append(ChrW(B))
-                ' A pass-through message has no CR: ">>", the port digit, two length digits, the message.
+                ' A pass-through message is ">>", the port digit, two length digits and the message,
+                ' whose own CR is part of it.
                 Dim Sent = Line.ToString
                 If Sent.StartsWith(">>") AndAlso Sent.Length >= 5 AndAlso IsNumeric(Sent.Substring(3, 2)) AndAlso Sent.Length = 5 + CInt(Sent.Substring(3, 2)) Then
                     Reply(PassThrough(CInt(Sent.Substring(2, 1)), Sent.Substring(5)))
@@ -42,17 +43,17 @@ Module Board
         Output.Flush()
     End Sub
 
-    Private Function Value(key As String, Optional fallback As String = "0") As String
+    Function Value(key As String, Optional fallback As String = "0") As String
         If State.ContainsKey(key) Then Return State(key)
         Return fallback
     End Function
 
-    Private Sub SetValue(key As String, newValue As String)
+    Sub SetValue(key As String, newValue As String)
         State(key) = newValue
         IO.File.WriteAllLines(StatePath, State.Select(Function(p) p.Key & "=" & p.Value))
     End Sub
 
-    Private Sub Load()
+    Sub Load()
         State = New Dictionary(Of String, String)
         If Not IO.File.Exists(StatePath) Then Return
         For Each Line In IO.File.ReadAllLines(StatePath)
@@ -131,10 +132,5 @@ Module Board
         End Select
         If command.StartsWith("ADFI") Then Return command & Value("ADC" & command.Substring(4))
         Return "ERR " & command
-    End Function
-
-    ''' <summary>No instrument stands behind the board's serial ports yet: every message gets this answer.</summary>
-    Private Function PassThrough(port As Integer, message As String) As String
-        Return "?" & vbCr
     End Function
 End Module
