@@ -38,14 +38,19 @@ Public Class BoardScreenTests
 
     <Fact>
     Public Sub EditsAreSavedToTheBoardAndShownAtTheNextStart()
-        Using Form = OpenBoard()
+        Using Form = OpenBoard("Block25=%+&+&+&+###00000")
             Form.dgvADC.Rows(7).Cells(0).Value = "Voltage Input"
-            Form.dgvPorts.Rows(1).Cells(0).Value = "J-GARLENOR OHS Stirrer"
+            ' The user moves on from the first port row (keeping its chiller) and picks a stirrer in the second.
+            Form.Activate()
+            Form.dgvPorts.Focus()
+            Form.dgvPorts.CurrentCell = Form.dgvPorts.Rows(1).Cells(0)
+            CType(Form.dgvPorts.EditingControl, ComboBox).SelectedItem = "J-GARLENOR OHS Stirrer"
+            Form.dgvPorts.CurrentCell = Form.dgvPorts.Rows(2).Cells(1)
             Play(Sub() Form.mnuSave.PerformClick())
         End Using
         Using Again = Reopen()
             Assert.Equal({"Voltage Input", "True", "60"}, {Again.dgvADC.Rows(7).Cells(0).Value.ToString, Again.dgvADC.Rows(7).Cells(2).Value.ToString, Again.dgvADC.Rows(7).Cells(7).Value.ToString})
-            Assert.Equal({"J-GARLENOR OHS Stirrer", "Inf, Port 2"}, {Again.dgvPorts.Rows(1).Cells(0).Value, Again.dgvPorts.Rows(1).Cells(2).Value})
+            Assert.Equal({"PolyScience Chiller", "J-GARLENOR OHS Stirrer", "Inf, Port 2"}, {Again.dgvPorts.Rows(0).Cells(0).Value, Again.dgvPorts.Rows(1).Cells(0).Value, Again.dgvPorts.Rows(1).Cells(2).Value})
         End Using
     End Sub
 

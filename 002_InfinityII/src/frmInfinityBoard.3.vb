@@ -194,6 +194,9 @@ Partial Public Class frmInfinityBoard
             dgvPorts.Rows(i).Cells(1).Value = MyInf.Configuration.PortData(i).Baud.ToString
         Next
         DGVSupport.SizeTable(dgvPorts, 0, 0, False)
+        ' Mono starts editing the first cell when the rows are added, before its value is set; the
+        ' editor takes the value now, or leaving the cell would store its blank.
+        dgvPorts.RefreshEdit()
 
         ' Five output rows, numbered in the headers as outputs 8 to 12. Only the in-use flag comes
         ' from the configuration; column 1 always starts at 0.
