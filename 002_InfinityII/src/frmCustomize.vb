@@ -9,10 +9,6 @@ Partial Public Class frmCustomize
     End Sub
 
     ''' <summary>
-    ''' pnlLog starts disabled in the designer, so the folder and file-name options stay locked
-    ''' until auto-logging is checked; unchecking locks them again but keeps what was entered.
-    ''' </summary>
-    ''' <summary>
     ''' Fills the controls kept elsewhere: gain and hysteresis from the pressure controller (kept in
     ''' GainIn and HysteresisIn), the GMP mode from the board, set-ATM-to-zero from the
     ''' configuration and the default path from the main window. The file-name choice is listened
@@ -44,6 +40,10 @@ Partial Public Class frmCustomize
         frmMain.DefaultPath = txbDefaultPath.Text
     End Sub
 
+    ''' <summary>
+    ''' pnlLog starts disabled in the designer, so the folder and file-name options stay locked
+    ''' until auto-logging is checked; unchecking locks them again but keeps what was entered.
+    ''' </summary>
     Private Sub ckbAutoLog_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ckbAutoLog.CheckedChanged
 
         If ckbAutoLog.Checked = True Then
