@@ -63,15 +63,15 @@ Module Instruments
 
     ''' <summary>"@" reset, T tare (zeroes what follows), S stable and SI immediate weight: "S", spaces, the number, a space, the unit.</summary>
     Private Function Balance(command As String) As String
-        Dim Net = CDbl(Value("BalanceWeight")) - CDbl(Value("BalanceTare"))
+        Dim Weighed = "S " & Format(CDbl(Value("BalanceWeight")) - CDbl(Value("BalanceTare")), "0.000").PadLeft(10) & " g" & vbCrLf
         Select Case command
             Case "@"
                 Return "A" & vbCrLf
             Case "T"
                 SetValue("BalanceTare", Value("BalanceWeight"))
-                Return "T S " & Format(Net, "0.000").PadLeft(10) & " g" & vbCrLf
+                Return "T " & Weighed
             Case "S", "SI"
-                Return "S " & Format(Net, "0.000").PadLeft(10) & " g" & vbCrLf
+                Return Weighed
         End Select
         Return "ES" & vbCrLf
     End Function
