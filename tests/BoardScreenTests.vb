@@ -82,6 +82,31 @@ Public Class BoardScreenTests
     End Sub
 
     <Fact>
+    Public Sub TheViewCellTakesAUsersEditOnAnInstalledRowOnly()
+        Using Form = OpenBoard()
+            ' The grid begins a user's edit only in a cell whose inherited state is not read-only.
+            Assert.Equal({False, True}, {Form.dgvADC.Rows(5).Cells(8).InheritedState.HasFlag(DataGridViewElementStates.ReadOnly),
+                                         Form.dgvADC.Rows(7).Cells(8).InheritedState.HasFlag(DataGridViewElementStates.ReadOnly)})
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ATypedDutyIsSentToTheBoardOnce()
+        Dim Log As New IO.MemoryStream
+        Using Form = OpenBoard()
+            Form.Activate()
+            Form.dgvPWM.CurrentCell = Form.dgvPWM.Rows(0).Cells(1)
+            Form.dgvPWM.BeginEdit(True)
+            Form.dgvPWM.EditingControl.Text = "300"
+            InfinityDef.DebugLogger.SW = New IO.StreamWriter(Log)
+            InfinityDef.DebugLogger.DebugLoggingActive = True
+            Form.dgvPWM.EndEdit()
+            InfinityDef.StopDebugLogging()
+        End Using
+        Assert.Single(Text.Encoding.ASCII.GetString(Log.ToArray).Split(CChar(vbLf)).Where(Function(l) l.Contains("PWM1D300")))
+    End Sub
+
+    <Fact>
     Public Sub DigitalOutputsSwitchInputsReadAndAnalogOutputsSetVolts()
         Using Form = OpenBoard()
             Form.cbxOutputs.SelectedIndex = 2

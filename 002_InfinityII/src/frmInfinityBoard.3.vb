@@ -20,7 +20,11 @@ Partial Public Class frmInfinityBoard
 
         DGVSupport.SizeTable(dgvADC, 0, 0, False)
 
+        ' Column 8 is editable and each row's View cell read-only until the lines below lift it:
+        ' Mono's grid keeps a cell of a read-only column read-only whatever the cell says.
+        dgvADC.Columns(8).ReadOnly = False
         For i = 0 To 8
+            dgvADC.Rows(i).Cells(8).ReadOnly = True
             ' Turns the stored sensor type into the display text in column 0. Other code compares
             ' these exact strings (ServiceCalibration, the DVR-1000 menu check and
             ' FindSensorArrayElement), so a change here must be made there too.

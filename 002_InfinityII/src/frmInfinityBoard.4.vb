@@ -878,7 +878,9 @@ Partial Public Class frmInfinityBoard
         s = dgvPWM.Rows(e.RowIndex).Cells(1).Value.ToString
         If GeneralCode.IsInteger(s, 0, 1023, 0) = False Then Exit Sub
 
+        RemoveHandler dgvPWM.CellValueChanged, AddressOf dgvPWM_CellValueChanged
         dgvPWM.EndEdit()
+        AddHandler dgvPWM.CellValueChanged, AddressOf dgvPWM_CellValueChanged
         ' PWM outputs are numbered from 1, so grid row 0 drives output 1.
         MyInf.SetPWMDutyCycle(e.RowIndex + 1, CInt(dgvPWM.Rows(e.RowIndex).Cells(1).Value))
 
