@@ -7,6 +7,7 @@ dotnet build 002_InfinityII/src/InfinityII.vbproj -nologo -v q
 eval "$(bash stubs/board-start.sh "$@" | sed 's/^/export /')"
 trap 'bash stubs/board-stop.sh' EXIT
 export MONO_IOMAP=all
+mkdir -p "$HOME/Desktop"
 program="mono 002_InfinityII/src/bin/Debug/net48/InfinityII.exe"
 if [ -z "$DISPLAY" ]; then
     xvfb-run -a -s "-screen 0 1280x1024x24" $program

@@ -87,6 +87,13 @@ Public Class BoardTests
     End Sub
 
     <Fact>
+    Public Sub TypeKBelowZeroFollowsTheReferenceTable()
+        Dim Thermocouple As New ThermocoupleDef(Nothing, ThermocoupleDef.TC_Type.Type_K)
+        Assert.Equal(-3.554, Thermocouple.GetVoltageFromTemperature(-100, ThermocoupleDef.TC_Type.Type_K), 0.01)
+        Assert.Equal(-5.891, Thermocouple.GetVoltageFromTemperature(-200, ThermocoupleDef.TC_Type.Type_K), 0.01)
+    End Sub
+
+    <Fact>
     Public Sub CJCOnThePICIsReadAndCalibrated()
         ' Bit 3 of the DVR flag byte puts the CJC on the PIC, with its counts in block 26.
         Dim Infinity = Connect("Block25=&+&+&+&++##00000")

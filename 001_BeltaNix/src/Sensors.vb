@@ -283,7 +283,7 @@ Public Class ThermocoupleDef
                     GetVoltageFromTemperature -= 6.7509059173E-11 * temp ^ 5
                     GetVoltageFromTemperature -= 5.7410327428E-13 * temp ^ 6
                     GetVoltageFromTemperature -= 3.1088872894E-15 * temp ^ 7
-                    GetVoltageFromTemperature -= 4.51609365E-19 * temp ^ 8
+                    GetVoltageFromTemperature -= 1.0451609365E-17 * temp ^ 8
                     GetVoltageFromTemperature -= 1.9889266878E-20 * temp ^ 9
                     GetVoltageFromTemperature -= 1.6322697486E-23 * temp ^ 10
                 Else
