@@ -226,21 +226,6 @@ Public Class BoardScreenTests
         Assert.Contains("DINRD1", IO.File.ReadAllText(Logged))
     End Sub
 
-    ''' <summary>A step that waits until the screen has opened a dialog box over the forms open now.</summary>
-    Private Function ADialog() As Action
-        Dim Open = Application.OpenForms.Count
-        Return Until(Function() Application.OpenForms.Count > Open)
-    End Function
-
-    ''' <summary>Answers the input box that the screen has open.</summary>
-    Private Function Answer(text As String) As Action
-        Return Sub()
-                   Dim Box = Application.OpenForms.Cast(Of Form).Last
-                   Box.Controls.OfType(Of TextBox).Single.Text = text
-                   Box.AcceptButton.PerformClick()
-               End Sub
-    End Function
-
     <Fact>
     Public Sub AWrongUnlockEntryLeavesTheControlsLocked()
         Using Form = OpenBoard()
@@ -250,22 +235,22 @@ Public Class BoardScreenTests
         End Using
     End Sub
 
-    ''' <summary>A step that keeps the text of the message box the screen has open, and closes it.</summary>
-    Private Function Read(into As Text.StringBuilder) As Action
-        Return Sub()
-                   ' Mono's message box keeps its text in this field.
-                   Dim Box = Application.OpenForms.Cast(Of Form).Last
-                   into.Append(Box.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(Box))
-                   Box.Close()
-               End Sub
-    End Function
-
     <Fact>
     Public Sub TheDvrMenuShowsTheSavedControlMode()
         Using Form = OpenBoard()
             Dim Message As New Text.StringBuilder
             Play(Sub() Form.mnuShowDVRMode.PerformClick(), ADialog(), Read(Message))
             Assert.Equal("Control mode is Vacuum output enabled." & vbCrLf & "Serial number is 12345", Message.ToString)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ACancelledDvrModeLeavesTheModeAsItWas()
+        Using Form = OpenBoard()
+            Play(Sub() Form.mnuUnlock.PerformClick(), ADialog(), Answer("F13B23A45561A7"), ADialog(), Answer("12345"))
+            Assert.True(Form.mnuSetDVRMode.Enabled)
+            Play(Sub() Form.mnuSetDVRMode.PerformClick(), ADialog(), Answer(""))
+            Assert.Equal(InfinityDef.DVRContolModes.VacuumOnly, Main.Infinity.DVR.ControlMode)
         End Using
     End Sub
 

@@ -23,15 +23,54 @@ Public Class CalibrationTests
         ' 30 degrees at PGA gain 1 is 503316.48 counts; the channel reads 5300.
         Assert.Equal({16777.216, 5300 - 503316.48}, {Saved().ADCData(1).Gain, Saved().ADCData(1).Offset})
     End Sub
+
+    <Fact>
+    Public Sub ACjcOnTheBoardsChipAsksForItsGain()
+        Using Form = OpenBoard("Block25=&+&+&+&++##00000")
+            Dim Message As New Text.StringBuilder
+            Calibrate(Form, 1, Function() True, Until(Function() Form.btnCJCRead.CanSelect),
+                      Sub() Form.txbCJCCalibrate.Text = "30", Sub() Form.txbCalibrateCJCGain.Text = "", Sub() Form.btnCJCRead.PerformClick(),
+                      ADialog(), Read(Message))
+            Assert.Equal("Enter the CJC gain in mV per degree C.", Message.ToString)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AClickOnTheCalibrateHeaderStartsNothing()
+        Using Form = OpenBoard()
+            ClickCalibrate(Form, -1)
+            DelayMS(700)
+            Assert.True(Form.dgvADC.Enabled)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AnErrorDuringCalibrationIsShownAndPollingGoesOn()
+        ' Without a CJC channel the thermocouple's reference read fails.
+        Using Form = OpenBoard("Block03=&&#$$(#0.0000000")
+            Dim Message As New Text.StringBuilder
+            Calibrate(Form, 0, Function() True, Until(Function() Form.btnPnlCalibrate.CanSelect), Sub() Form.btnPnlCalibrate.PerformClick(),
+                      Until(Function() Form.btnTCRead.CanSelect), Sub() Form.btnTCRead.PerformClick(), ADialog(), Read(Message))
+            Assert.Contains("Object reference", Message.ToString)
+            Assert.True(Form.dgvADC.Enabled)
+            Form.dgvADC.Rows(5).Cells(8).Value = True
+            SetState("ADC5=1234")
+            DelayMS(1000)
+            Assert.Equal("1234", Form.dgvADC.Rows(5).Cells(10).Value)
+        End Using
+    End Sub
     <Fact>
     Public Sub TheThermocoupleGainComesFromTheCalibratorsTwoPoints()
+        Dim Message As New Text.StringBuilder
         Using Form = OpenBoard()
-            Calibrate(Form, 0, Function() Form.btnPnlCalibrate.CanSelect OrElse Form.btnTCRead.CanSelect,
-                      Sub() Form.btnPnlCalibrate.PerformClick(), Sub() Form.btnTCRead.PerformClick(),
+            Calibrate(Form, 0, Function() True, Until(Function() Form.btnPnlCalibrate.CanSelect),
+                      Sub() Form.btnPnlCalibrate.PerformClick(), Until(Function() Form.btnTCRead.CanSelect), Sub() Form.btnTCRead.PerformClick(),
                       Until(Function() Form.lblInstruction.Text.StartsWith("Instruction 2")), Sub() SetState("ADC0=273589"),
+                      Sub() Form.txbTCCalibrate.Text = "", Sub() Form.btnTCRead.PerformClick(), ADialog(), Read(Message),
                       Sub() Form.txbTCCalibrate.Text = "100", Sub() Form.btnTCRead.PerformClick(),
                       Until(Function() Form.btnTCRead.Text = "Exit"), Sub() Form.btnTCRead.PerformClick())
         End Using
+        Assert.Equal("You must enter the calibrator's temperature in degrees C.", Message.ToString)
         ' The calibrator's step is 219902 counts at PGA gain 32.
         Dim Expected = Main.Infinity.Thermocouple(0).GetVoltageFromTemperature(100, ThermocoupleDef.TC_Type.Type_K) / (219902 / 1677.7216 / 32)
         Assert.Equal(Expected, Saved().ADCData(0).Gain, 6)
@@ -52,16 +91,33 @@ Public Class CalibrationTests
     End Sub
 
     <Fact>
+    Public Sub EqualBuffersEndThePhCalibrationWithNothingStored()
+        Using Form = OpenBoard()
+            Dim Before = Main.Infinity.Configuration.ADCData(3).Gain
+            Dim Message As New Text.StringBuilder
+            Calibrate(Form, 3, Function() True, Until(Function() Form.btnpHRead.CanSelect),
+                      Sub() Form.txbpHCalibrate.Text = "7", Sub() Form.txbpHTemperature.Text = "25", Sub() Form.btnpHRead.PerformClick(),
+                      Until(Function() Form.lblInstruction.Text.StartsWith("Instruction 2")), Sub() Form.btnpHRead.PerformClick(), ADialog(), Read(Message),
+                      Until(Function() Form.dgvADC.Enabled Or Form.btnpHRead.Text = "Exit"), Sub() If Form.btnpHRead.Text = "Exit" Then Form.btnpHRead.PerformClick())
+            Assert.Equal("The value of the pH buffer is the same for both measurements.   Start the calibration again.", Message.ToString)
+            Assert.Equal(Before, Main.Infinity.Configuration.ADCData(3).Gain)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub AGageTransducerStartsAtAtmosphereAndIsRemembered()
         Infinity_II.My.MySettings.Default.IsGageXducer = False
+        Dim Message As New Text.StringBuilder
         Using Form = OpenBoard()
-            Calibrate(Form, 4, Function() Form.btnXducerRead.CanSelect,
+            Calibrate(Form, 4, Function() True, Until(Function() Form.btnXducerRead.CanSelect),
                       Sub() Form.rdoCalibrateXducerGage.Checked = True, Sub() Form.btnXducerRead.PerformClick(),
                       Until(Function() Form.lblInstruction.Text.StartsWith("Instruction 2")), Sub() SetState("ADC4=2470000"),
+                      Sub() Form.btnXducerRead.PerformClick(), ADialog(), Read(Message),
                       Sub() Form.txbCalibrateXducerActual.Text = "100", Sub() Form.btnXducerRead.PerformClick(),
                       Until(Function() Form.btnXducerRead.Text = "Exit"), Sub() Form.btnXducerRead.PerformClick())
         End Using
         Assert.Equal({10000.0, 1470000.0}, {Saved().ADCData(4).Gain, Saved().ADCData(4).Offset})
+        Assert.Equal("You must enter the actual pressure.", Message.ToString)
         Assert.True(Infinity_II.My.MySettings.Default.IsGageXducer)
     End Sub
 

@@ -28,4 +28,25 @@ Public Class LoginTests
         Assert.Equal("bob", Main.UserName)
         Assert.True(Login.IsDisposed)
     End Sub
+
+    <Fact>
+    Public Sub NoMoreThan48UsersAreRegistered()
+        Main.DefaultPath = IO.Path.Combine(IO.Path.GetTempPath(), "login" & Guid.NewGuid().ToString("N"))
+        IO.Directory.CreateDirectory(Main.DefaultPath)
+        Call New frmLogin().SaveChanges()
+        Dim Register As New frmLogin
+        Register.Show()
+        Dim Message As New Text.StringBuilder
+        Play(Sub()
+                 For U = 1 To 49
+                     Register.mnuAdd.PerformClick()
+                     Register.txbNewUser.Text = "user" & U
+                     Register.txbNewPassword.Text = "secret" & U
+                     Register.btnAddUser.PerformClick()
+                 Next
+             End Sub, ADialog(), Read(Message))
+        Assert.Equal("48 users are registered, the most there can be.   Delete a user before adding another.", Message.ToString)
+        Assert.Equal(48, Register.cbxUser.Items.Count)
+        Register.Close()
+    End Sub
 End Class

@@ -53,6 +53,31 @@ Module Screen
         PlayWhen(ready, Sub() ClickCalibrate(form, row), steps)
     End Sub
 
+    ''' <summary>A step that waits until the screen has opened a dialog box over the forms open now.</summary>
+    Public Function ADialog() As Action
+        Dim Open = Application.OpenForms.Count
+        Return Until(Function() Application.OpenForms.Count > Open)
+    End Function
+
+    ''' <summary>Answers the input box that the screen has open.</summary>
+    Public Function Answer(text As String) As Action
+        Return Sub()
+                   Dim Box = Application.OpenForms.Cast(Of Form).Last
+                   Box.Controls.OfType(Of TextBox).Single.Text = text
+                   Box.AcceptButton.PerformClick()
+               End Sub
+    End Function
+
+    ''' <summary>A step that keeps the text of the message box the screen has open, and closes it.</summary>
+    Public Function Read(into As Text.StringBuilder) As Action
+        Return Sub()
+                   ' Mono's message box keeps its text in this field.
+                   Dim Box = Application.OpenForms.Cast(Of Form).Last
+                   into.Append(Box.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(Box))
+                   Box.Close()
+               End Sub
+    End Function
+
     Private Class NotYet
         Inherits Exception
     End Class

@@ -304,8 +304,8 @@ Partial Public Class frmInfinityBoard
     Private Sub MyTimer_Tick(sender As Object, e As EventArgs) Handles MyTimer.Tick
         Try
             ' Stopping first keeps ticks from overlapping while slow reads or a blocking
-            ' calibration run. If an exception is caught, the Start call is skipped and polling
-            ' does not resume.
+            ' calibration run. On an open screen an exception is shown, the grids are given back
+            ' and polling resumes; on a closed one the timer stays stopped.
             MyTimer.Stop()
             Me.ReadAnalogInputs()
             ' Calibration runs inside this call. Its wait loops keep the timer stopped, so the
@@ -313,6 +313,13 @@ Partial Public Class frmInfinityBoard
             If SerialRequests.RequestLoaded Then Me.ServiceSerialRequestes()
             MyTimer.Start()
         Catch ex As Exception
+            If IsDisposed Then Exit Sub
+            MessageBox.Show(ex.Message, "Board Error", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
+            pnlCalibration.Visible = False
+            dgvADC.Enabled = True
+            dgvPorts.Enabled = True
+            dgvPWM.Enabled = True
+            MyTimer.Start()
         End Try
     End Sub
 
@@ -503,9 +510,9 @@ Partial Public Class frmInfinityBoard
             Call Application.DoEvents()
         Loop
         ContinueStep = False
-        ' The entry must be a number from 0 to 50. Otherwise a message is shown and nothing is
-        ' stored.
-        If IsDouble(txbCJCCalibrate.Text, 0, 50) Then
+        ' The entry must be a number from 0 to 50, and the gain box a number when the CJC is on the
+        ' PIC. Otherwise a message is shown and nothing is stored.
+        If IsDouble(txbCJCCalibrate.Text, 0, 50) And (MyInf.CJC.CJCisonPic = False OrElse IsDouble(txbCalibrateCJCGain.Text)) Then
             If MyInf.CJC.CJCisonPic = False Then
                 counts = 0
                 ' 32 raw readings are summed. Adding 16 before the integer division by 32 rounds
@@ -536,6 +543,8 @@ Partial Public Class frmInfinityBoard
                 DelayMS(100)
             Loop
             ContinueStep = False
+        ElseIf IsDouble(txbCJCCalibrate.Text, 0, 50) Then
+            MessageBox.Show("Enter the CJC gain in mV per degree C.", "Invalid Input", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
         Else
             MessageBox.Show("Enter the board temperature in degrees C.  Range: 0.0 to 50.0.", "Invalid Input", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
         End If

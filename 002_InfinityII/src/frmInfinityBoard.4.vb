@@ -95,8 +95,13 @@ Partial Public Class frmInfinityBoard
 
             btnTCRead.Visible = True
             Application.DoEvents()
-            Do Until ContinueStep = True
-                Application.DoEvents()
+            Do 'Ask user to enter the high temperature
+                Do Until ContinueStep = True
+                    Application.DoEvents()
+                Loop
+                ContinueStep = False
+                If GeneralCode.IsDouble(txbTCCalibrate.Text) = True Then Exit Do
+                MessageBox.Show("You must enter the calibrator's temperature in degrees C.", "Missing Information", MessageBoxButtons.OK, MessageBoxIcon.Stop, MessageBoxDefaultButton.Button1)
             Loop
             btnTCRead.Visible = False
             ContinueStep = False
@@ -121,7 +126,7 @@ Partial Public Class frmInfinityBoard
 
             ' The gain is the table voltage for the entered temperature divided by the measured
             ' change. For example, a 4.10 mV expected voltage against a 4.00 mV measured change
-            ' gives a gain of 1.025. CDbl throws if the temperature box is not numeric.
+            ' gives a gain of 1.025.
             MyInf.Configuration.ADCData(fastChannel).Gain = z / mv
         End If
         lblTCCalibrate.Visible = False
@@ -244,9 +249,12 @@ Partial Public Class frmInfinityBoard
             MessageBox.Show("You must enter the value of the pH buffer (Range: 0.5 to 13.5) and the temperature of the buffer (Range: 0 to 75C).", "Missing Information", MessageBoxButtons.OK, MessageBoxIcon.Stop, MessageBoxDefaultButton.Button1)
         Loop
         valpH2 = CDbl(txbpHCalibrate.Text)
-        ' Equal buffer values make mV7_2 equal mV7. The message is only informational here:
-        ' execution continues to the second read.
-        If valpH1 = valpH2 Then MessageBox.Show("The value of the pH buffer is the same for both measurements.   Start the calibration again.", "Invalid Entry", MessageBoxButtons.OK, MessageBoxIcon.Stop, MessageBoxDefaultButton.Button1)
+        ' Equal buffer values make mV7_2 equal mV7, so the calibration ends with nothing stored.
+        If valpH1 = valpH2 Then
+            MessageBox.Show("The value of the pH buffer is the same for both measurements.   Start the calibration again.", "Invalid Entry", MessageBoxButtons.OK, MessageBoxIcon.Stop, MessageBoxDefaultButton.Button1)
+            gbxpHCalibration.Visible = False
+            Exit Sub
+        End If
 
         'Get the temerature of the pH buffer solution
         pHTemp2 = CDbl(txbpHTemperature.Text)
@@ -262,8 +270,8 @@ Partial Public Class frmInfinityBoard
         'Get the 2nd millivoltage measurement
         valmV2 = ADCvalue1 / 1677.7216 / MyInf.Configuration.ADCData(fastChannel).PGAGain
         Dim mV7_2 As Double
-        ' Both expected values use the slope computed at the first buffer's temperature.
-        mV7_2 = (7 - valpH2) * slope
+        ' The second expected value uses the slope at the second buffer's temperature.
+        mV7_2 = (7 - valpH2) * (54.2 + 0.1984 * pHTemp2)
 
         ' Gain is the ratio of the expected mV span to the measured mV span. With buffers 4 and 10
         ' at 25C the expected span is 354.96 mV, so a measured span of 340 mV gives a gain of
@@ -318,8 +326,13 @@ Partial Public Class frmInfinityBoard
         ' CheckedChanged handler, which fills the text boxes.
         If My.Settings.IsGageXducer Then rdoCalibrateXducerGage.Checked = True
 
-        Do Until ContinueStep = True
-            Application.DoEvents()
+        Do 'Ask user to enter the low pressure
+            Do Until ContinueStep = True
+                Application.DoEvents()
+            Loop
+            ContinueStep = False
+            If txbCalibrateXducerActual.Text = "Atm" Or GeneralCode.IsDouble(txbCalibrateXducerActual.Text) Then Exit Do
+            MessageBox.Show("You must enter the actual pressure.", "Missing Information", MessageBoxButtons.OK, MessageBoxIcon.Stop, MessageBoxDefaultButton.Button1)
         Loop
         ContinueStep = False
         ' "Atm" (set by the Absolute/Gage radio handler) means atmospheric, so the low point is
@@ -342,14 +355,21 @@ Partial Public Class frmInfinityBoard
 
         lblInstruction.Text = "Instruction 2:  Adjust the pressure on the transducer to a value close to the 'Maximum Pressure' value.    When the preassure stabilizes, enter the actual pressure in the calibration text box, then click the Read button."
         btnXducerRead.Visible = True
-        Do Until ContinueStep = True
-            Application.DoEvents()
+        Do 'Ask user to enter the high pressure
+            Do Until ContinueStep = True
+                Application.DoEvents()
+            Loop
+            ContinueStep = False
+            If GeneralCode.IsDouble(txbCalibrateXducerActual.Text) Then Exit Do
+            MessageBox.Show("You must enter the actual pressure.", "Missing Information", MessageBoxButtons.OK, MessageBoxIcon.Stop, MessageBoxDefaultButton.Button1)
         Loop
         ContinueStep = False
-        ' The gage choice is saved only when true, so an existing gage setting stays set after an
-        ' Absolute calibration.
+        ' The gage choice is saved, so the next calibration starts with the same choice.
         If rdoCalibrateXducerGage.Checked = True Then
             My.Settings.IsGageXducer = True
+            My.Settings.Save()
+        Else
+            My.Settings.IsGageXducer = False
             My.Settings.Save()
         End If
 

@@ -6,7 +6,7 @@ Partial Public Class frmInfinityBoard
 #Region "frmConfig Events"
 
     Private Sub dgvADC_CellMouseUp(sender As Object, e As DataGridViewCellMouseEventArgs) Handles dgvADC.CellMouseUp
-        If e.ColumnIndex = 11 Then
+        If e.ColumnIndex = 11 And e.RowIndex >= 0 Then
             If (MyInf.Configuration.ADCData(e.RowIndex).Installed = True And MyInf.Configuration.ADCData(e.RowIndex).Inuse = True) Then
                 SerialRequests.RequestType = SerialStates.CalibrateRequested
                 SerialRequests.Element = e.RowIndex
@@ -327,9 +327,11 @@ Partial Public Class frmInfinityBoard
         ElseIf answer = "2" Then
             MyInf.DVR.ControlMode = InfinityDef.DVRContolModes.VacuumOnly
             MyInf.Configuration.DVRData.ControlMode = InfinityDef.DVRContolModes.VacuumOnly
-        Else
+        ElseIf answer = "3" Then
             MyInf.DVR.ControlMode = InfinityDef.DVRContolModes.VacuumAndPressure
             MyInf.Configuration.DVRData.ControlMode = InfinityDef.DVRContolModes.VacuumAndPressure
+        Else
+            Exit Sub
         End If
         SaveConfiguration()
     End Sub
@@ -353,9 +355,11 @@ Partial Public Class frmInfinityBoard
             ElseIf answer = "2" Then
                 MyInf.DVR.ControlMode = InfinityDef.DVRContolModes.VacuumOnly
                 MyInf.Configuration.DVRData.ControlMode = InfinityDef.DVRContolModes.VacuumOnly
-            Else
+            ElseIf answer = "3" Then
                 MyInf.DVR.ControlMode = InfinityDef.DVRContolModes.VacuumAndPressure
                 MyInf.Configuration.DVRData.ControlMode = InfinityDef.DVRContolModes.VacuumAndPressure
+            Else
+                Exit Sub
             End If
             SaveConfiguration()
         Else

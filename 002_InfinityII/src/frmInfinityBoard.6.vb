@@ -18,28 +18,28 @@ Partial Public Class frmInfinityBoard
     End Structure
 
     Private Sub pbxVacUp_Click(sender As Object, e As EventArgs) Handles pbxVacUp.Click
-        Dim Val As Integer = CInt(txbVacPWM.Text) + 50
+        Dim Val As Integer = CInt(Conversion.Val(txbVacPWM.Text)) + 50
         Val = EnforceLimits(Val, 0, 4095)
         txbVacPWM.Text = Val.ToString
         MyInf.DVR.SetVacuumDACOutput(Val)
     End Sub
 
     Private Sub pbxVacDown_Click(sender As Object, e As EventArgs) Handles pbxVacDown.Click
-        Dim Val As Integer = CInt(txbVacPWM.Text) - 50
+        Dim Val As Integer = CInt(Conversion.Val(txbVacPWM.Text)) - 50
         Val = EnforceLimits(Val, 0, 4095)
         txbVacPWM.Text = Val.ToString
         MyInf.DVR.SetVacuumDACOutput(Val)
     End Sub
 
     Private Sub pbxPressUp_Click(sender As Object, e As EventArgs) Handles pbxPressUp.Click
-        Dim Val As Integer = CInt(txbPressPWM.Text) + 50
+        Dim Val As Integer = CInt(Conversion.Val(txbPressPWM.Text)) + 50
         Val = EnforceLimits(Val, 0, 4095)
         txbPressPWM.Text = Val.ToString
         MyInf.DVR.SetPressureDACOutput(Val)
     End Sub
 
     Private Sub pbxPressDown_Click(sender As Object, e As EventArgs) Handles pbxPressDown.Click
-        Dim Val As Integer = CInt(txbPressPWM.Text) - 50
+        Dim Val As Integer = CInt(Conversion.Val(txbPressPWM.Text)) - 50
         Val = EnforceLimits(Val, 0, 4095)
         txbPressPWM.Text = Val.ToString
         MyInf.DVR.SetPressureDACOutput(Val)
@@ -183,7 +183,7 @@ Partial Public Class frmInfinityBoard
         btnReadTC.BackColor = Color.Salmon
         Try
             ' The loop exits only when Toggle turns True. Any exception from the board also ends
-            ' it, and the Catch block discards that exception without a message.
+            ' it: the Catch block shows it and, as a stop click does, gives the controls back.
             Do Until Toggle
                 ' The thermocouple channel is read from the combo box on every pass. Its own panel
                 ' stays enabled, so choosing another channel while the loop runs switches the
@@ -195,7 +195,8 @@ Partial Public Class frmInfinityBoard
                 DelayMS(300)
             Loop
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "Read Error", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
+            btnReadTC_Click(sender, e)
         End Try
     End Sub
 
@@ -240,7 +241,8 @@ Partial Public Class frmInfinityBoard
                 DelayMS(300)
             Loop
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "Read Error", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
+            btnReadpH_Click(sender, e)
         End Try
     End Sub
 
@@ -283,7 +285,8 @@ Partial Public Class frmInfinityBoard
                 DelayMS(300)
             Loop
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "Read Error", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
+            btnReadCJC_Click(sender, e)
         End Try
     End Sub
 
@@ -327,7 +330,8 @@ Partial Public Class frmInfinityBoard
                 DelayMS(300)
             Loop
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "Read Error", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
+            btnReadPressure_Click(sender, e)
         End Try
     End Sub
 
@@ -369,7 +373,8 @@ Partial Public Class frmInfinityBoard
                 DelayMS(300)
             Loop
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "Read Error", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
+            btnReadRTD_Click(sender, e)
         End Try
     End Sub
 
@@ -413,6 +418,7 @@ Partial Public Class frmInfinityBoard
             Index = cbxVoltage.SelectedIndex
         Else
             MessageBox.Show("Channel " & cbxVoltage.SelectedIndex.ToString & " is not implemented.", "Channel Not Present", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
+            btnReadVoltage_Click(sender, e)
             Exit Sub
         End If
         Try
@@ -423,7 +429,8 @@ Partial Public Class frmInfinityBoard
                 DelayMS(300)
             Loop
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "Read Error", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
+            btnReadVoltage_Click(sender, e)
         End Try
     End Sub
 
@@ -469,7 +476,8 @@ Partial Public Class frmInfinityBoard
                 DelayMS(300)
             Loop
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "Read Error", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
+            btnReadDVRSensor_Click(sender, e)
         End Try
     End Sub
 
@@ -487,8 +495,8 @@ Partial Public Class frmInfinityBoard
         ' so Cancel leaves the controls locked.
         Entry = InputBox("Enter password to unlock configuration controls.", "Unlock Controls")
         ' The entry is upper-cased before the comparison, so the password is accepted in any
-        ' letter case.
-        If Entry.ToUpper = "THEMASTEROFTHEUNIVERSE" Then
+        ' letter case. Only the master password's SHA-256 hash is kept here.
+        If Convert.ToBase64String(Security.Cryptography.SHA256.Create().ComputeHash(System.Text.Encoding.UTF8.GetBytes(Entry.ToUpper))) = "pwdSHH5koHRlDG6dje/5N6a1Pu2gkCK8AIvBeI4amXM=" Then
             Unlock = True
         Else
             ' The serial number is only asked for after the master password fails. The serial code

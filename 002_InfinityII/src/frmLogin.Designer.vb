@@ -182,6 +182,7 @@ Partial Class frmLogin
         '
         Me.txbNewPassword.Location = New System.Drawing.Point(94, 58)
         Me.txbNewPassword.Name = "txbNewPassword"
+        Me.txbNewPassword.MaxLength = 99
         Me.txbNewPassword.Size = New System.Drawing.Size(284, 20)
         Me.txbNewPassword.TabIndex = 3
         '
@@ -198,6 +199,7 @@ Partial Class frmLogin
         '
         Me.txbNewUser.Location = New System.Drawing.Point(96, 24)
         Me.txbNewUser.Name = "txbNewUser"
+        Me.txbNewUser.MaxLength = 99
         Me.txbNewUser.Size = New System.Drawing.Size(284, 20)
         Me.txbNewUser.TabIndex = 1
         '

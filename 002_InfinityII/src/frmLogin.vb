@@ -19,10 +19,10 @@ Public Class frmLogin
                     If tmp.Length > 2 Then
                         Pass = CType(tmp.Substring(0, 2), Integer)
                         Users(U, 0) = tmp.Substring(2, Pass)
-                        cbxUser.Items.Add(Users(U, 0))
                         tmp = tmp.Substring(Pass + 2)
                         Pass = CType(tmp.Substring(0, 2), Integer)
                         Users(U, 1) = tmp.Substring(2, Pass)
+                        cbxUser.Items.Add(Users(U, 0))
                         tmp = tmp.Substring(Pass + 2)
                         TotalUsers += 1
                     Else
@@ -117,6 +117,8 @@ Public Class frmLogin
     Private Sub btnAddUser_Click(sender As Object, e As EventArgs) Handles btnAddUser.Click
         If (txbNewUser.Text.Length() < 2) Or (txbNewPassword.Text.Length() < 6) Then
             MessageBox.Show("You must enter a full user name and a password with a lenght of at least 6 charactors.", "Incomplete Data", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
+        ElseIf TotalUsers > 47 Then
+            MessageBox.Show("48 users are registered, the most there can be.   Delete a user before adding another.", "Too Many Users", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
         Else
             ChangesWereMade = True
             Users(TotalUsers, 0) = txbNewUser.Text
