@@ -84,6 +84,21 @@ Public Class BoardTests
         SetState("ADC5=0")
         Assert.Equal(0.0, Infinity.Voltage(0).GetVoltage(), 6)
         Assert.Equal(5.0 * 7 / 8, Infinity.Voltage(0).Data.Average, 6)
+        ' A zero reading (an open RTD) is infinite; the average is back once its slot is replaced.
+        SetState("ADC2=0")
+        Assert.True(Double.IsInfinity(Infinity.RTD(0).GetTemperature()))
+        SetState("ADC2=-2013266")
+        For i = 1 To 8
+            Infinity.RTD(0).GetTemperature()
+        Next
+        Assert.Equal(21.64, Infinity.RTD(0).Data.Average, 2)
+    End Sub
+
+    <Fact>
+    Public Sub IsIntegerHandsBackTheNumber()
+        Dim Number As Integer = -1
+        Assert.True(IsInteger("42", 0, 100, Number))
+        Assert.Equal(42, Number)
     End Sub
 
     <Fact>
@@ -133,6 +148,10 @@ Public Class BoardTests
         Infinity.Configuration.PWMData(0).Frequency = "4.92 kHz (9 bits)"
         Infinity.SetPWMDutyCycle(2, 600)
         Assert.Equal(300, Infinity.GetPWMDutyCycle(2))
+        ' A read that fails on every try gives 0.
+        Dim Absent As New InfinityDef()
+        Absent.Initialize("/dev/ttyUSB-none")
+        Assert.Equal(0, Absent.GetPWMDutyCycle(2))
     End Sub
 
     <Fact>

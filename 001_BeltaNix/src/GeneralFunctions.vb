@@ -59,7 +59,7 @@ Public Module GeneralFunctions
         Return isok
     End Function
 
-    Public Function IsInteger(ByRef myString As String, Optional ByVal minimum As Integer = Integer.MinValue, Optional ByVal maximum As Integer = Integer.MaxValue, Optional ByVal number As Integer = 0) As Boolean
+    Public Function IsInteger(ByRef myString As String, Optional ByVal minimum As Integer = Integer.MinValue, Optional ByVal maximum As Integer = Integer.MaxValue, Optional ByRef number As Integer = 0) As Boolean
         'Input a string to check if it can be interpreted as an integer. It does not accept commas or decimal points.
         'Format is [sign] digits
         'Note: an empty string returns false

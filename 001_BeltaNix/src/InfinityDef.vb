@@ -1575,7 +1575,7 @@ Public Class InfinityDef
                 If Temp.Chars(x - 7) = "." Then Decimalflag = True
             Next
             If Decimalflag = False Then
-                If x < 15 Then
+                If x <= 15 Then
                     Data16(x) = "."
                     x += 1
                 End If
@@ -1729,7 +1729,7 @@ Public Class InfinityDef
                 If Command.Substring(0, 2) <> ">>" Then Command &= vbCr
                 MyPort.Write(Command)
 
-                If Command = "SPSCD" Then
+                If Command = "SPSCD" & vbCr Then
                     'SPSCD returns numbers separated by carraige returns
                     GeneralFunctions.DelayMS(500)
                     Send = MyPort.ReadExisting
@@ -1740,10 +1740,13 @@ Public Class InfinityDef
                     End If
 
                 ElseIf Command.Substring(0, 2) = ">>" Then
-                    ' A pass-through reply has no fixed terminator. The code waits for the first
-                    ' byte, then polls every 20 ms until the byte count stops growing, then takes
-                    ' everything received.
+                    ' A pass-through reply has no fixed terminator. The code waits up to ReadTimeout
+                    ' for the first byte (a timeout becomes "Error"), then polls every 20 ms until the
+                    ' byte count stops growing, then takes everything received.
+                    Dim FirstByteBy As Date = Now.AddMilliseconds(MyPort.ReadTimeout)
                     Do Until MyPort.BytesToRead > 0
+                        If Now > FirstByteBy Then Throw New TimeoutException()
+                        Application.DoEvents()
                     Loop
                     Do
                         ByteCount = MyPort.BytesToRead
@@ -2311,7 +2314,7 @@ Public Class InfinityDef
             If ex.Message = "User Requested Abort" Then Throw
             Temp = "0"
         End Try
-        GetPWMDutyCycle = Temp
+        GetPWMDutyCycle = Val(Temp)
     End Function
 
 #End Region

@@ -1895,8 +1895,8 @@ Public Module InstrumentDrivers
             ' A VB Static local in an instance method is kept per instance. It keeps frames to
             ' this stirrer at least 25 ms apart across calls.
             Static LastUpdateTime As DateTime = Now
-            ' Seven bytes hold exactly a one-register read reply: address, function, byte count,
-            ' two data bytes and two CRC bytes.
+            ' Seven bytes hold a one-register read reply: address, function, byte count, two data
+            ' bytes and two CRC bytes. A longer reply, such as three registers, grows the array.
             Dim RA(6) As Byte
             Dim length As Integer
             Dim ETime As DateTime
@@ -1925,6 +1925,7 @@ Public Module InstrumentDrivers
                             Else
                                 ' Bytes are copied into RA starting at index 0. Setting ETime to
                                 ' Now then ends both loops.
+                                ReDim RA(Math.Max(RA.Length, MyPort.BytesToRead) - 1)
                                 For i As Integer = 0 To MyPort.BytesToRead - 1
                                     RA(i) = CByte(MyPort.ReadByte)
                                 Next

@@ -92,9 +92,10 @@ Public Class RTDDef
             Data.Average = Data.Temperature
             HasFirstReadingBeenTaken = True
         Else
-            avgSUM = avgSUM - AllTemps(myindex)
+            ' The sum is taken over the slots again, so an infinite reading (zero counts) leaves
+            ' the average once its slot has been replaced.
             AllTemps(myindex) = Data.Temperature
-            avgSUM = avgSUM + Data.Temperature
+            avgSUM = AllTemps.Sum()
             Data.Average = avgSUM / 8.0
             myindex = (myindex + 1) And 7 'mod 8
         End If

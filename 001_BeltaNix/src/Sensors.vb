@@ -460,7 +460,7 @@ Public Class pHProbeDef
         pHReactivity(23) = 0.000085
         pHReactivity(24) = 0.00007
         pHReactivity(25) = 0.00005
-        pHReactivity(26) = 0.0000049
+        pHReactivity(26) = 0.000049
         pHReactivity(27) = 0.000045
         pHReactivity(28) = 0.000042
         pHReactivity(29) = 0.00004
