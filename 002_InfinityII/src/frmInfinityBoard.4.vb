@@ -104,7 +104,6 @@ Partial Public Class frmInfinityBoard
                 MessageBox.Show("You must enter the calibrator's temperature in degrees C.", "Missing Information", MessageBoxButtons.OK, MessageBoxIcon.Stop, MessageBoxDefaultButton.Button1)
             Loop
             btnTCRead.Visible = False
-            ContinueStep = False
 
             Application.DoEvents()
             btnTCRead.Visible = False
@@ -334,7 +333,6 @@ Partial Public Class frmInfinityBoard
             If txbCalibrateXducerActual.Text = "Atm" Or GeneralCode.IsDouble(txbCalibrateXducerActual.Text) Then Exit Do
             MessageBox.Show("You must enter the actual pressure.", "Missing Information", MessageBoxButtons.OK, MessageBoxIcon.Stop, MessageBoxDefaultButton.Button1)
         Loop
-        ContinueStep = False
         ' "Atm" (set by the Absolute/Gage radio handler) means atmospheric, so the low point is
         ' treated as zero gauge pressure.
         If txbCalibrateXducerActual.Text = "Atm" Then
@@ -363,15 +361,9 @@ Partial Public Class frmInfinityBoard
             If GeneralCode.IsDouble(txbCalibrateXducerActual.Text) Then Exit Do
             MessageBox.Show("You must enter the actual pressure.", "Missing Information", MessageBoxButtons.OK, MessageBoxIcon.Stop, MessageBoxDefaultButton.Button1)
         Loop
-        ContinueStep = False
         ' The gage choice is saved, so the next calibration starts with the same choice.
-        If rdoCalibrateXducerGage.Checked = True Then
-            My.Settings.IsGageXducer = True
-            My.Settings.Save()
-        Else
-            My.Settings.IsGageXducer = False
-            My.Settings.Save()
-        End If
+        My.Settings.IsGageXducer = rdoCalibrateXducerGage.Checked
+        My.Settings.Save()
 
         maxpressure = CDbl(txbCalibrateXducerActual.Text)
 
