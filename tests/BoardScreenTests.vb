@@ -250,7 +250,7 @@ Public Class BoardScreenTests
             Play(Sub() Form.mnuUnlock.PerformClick(), ADialog(), Answer("F13B23A45561A7"), ADialog(), Answer("12345"))
             Assert.True(Form.mnuSetDVRMode.Enabled)
             Play(Sub() Form.mnuSetDVRMode.PerformClick(), ADialog(), Answer(""))
-            Assert.Equal(InfinityDef.DVRContolModes.VacuumOnly, Main.Infinity.DVR.ControlMode)
+            Assert.Equal(InfinityDef.DVRControlModes.VacuumOnly, Main.Infinity.DVR.ControlMode)
         End Using
     End Sub
 

@@ -174,7 +174,7 @@ Public Class BoardTests
     Public Sub PressureControllerThroughDVRDef()
         Dim Infinity = Connect()
         Dim DVR = Infinity.DVR
-        DVR.ControlMode = InfinityDef.DVRContolModes.PressureOnly
+        DVR.ControlMode = InfinityDef.DVRControlModes.PressureOnly
         DVR.StartControl()
         Assert.Equal("1", StateValue("PCARN"))
         Assert.True(DVR.IsPressureControlActive)

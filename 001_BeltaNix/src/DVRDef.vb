@@ -32,7 +32,7 @@ Public Class DVRDef
     ''' <summary>
     ''' Read only by StartControl, so it must be chosen before control is started.
     ''' </summary>
-    Public ControlMode As InfinityDef.DVRContolModes
+    Public ControlMode As InfinityDef.DVRControlModes
     ''' <summary>
     ''' Local record of what was last sent. StartControl does nothing while it is True, but
     ''' StopControl always sends the stop command.
@@ -102,11 +102,11 @@ Public Class DVRDef
         ' Sends PCA control code 2 for vacuum, 1 for pressure and 3 for both. ControlIsRunning
         ' becomes True even when ControlMode matches none of these.
         If ControlIsRunning = False Then
-            If ControlMode = InfinityDef.DVRContolModes.VacuumOnly Then
+            If ControlMode = InfinityDef.DVRControlModes.VacuumOnly Then
                 MyInf.StartPCAControl(2)
-            ElseIf ControlMode = InfinityDef.DVRContolModes.PressureOnly Then
+            ElseIf ControlMode = InfinityDef.DVRControlModes.PressureOnly Then
                 MyInf.StartPCAControl(1)
-            ElseIf ControlMode = InfinityDef.DVRContolModes.VacuumAndPressure Then
+            ElseIf ControlMode = InfinityDef.DVRControlModes.VacuumAndPressure Then
                 MyInf.StartPCAControl(3)
             End If
             ControlIsRunning = True

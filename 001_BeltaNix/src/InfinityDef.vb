@@ -156,7 +156,7 @@ Public Class InfinityDef
         Balance_Mettler
         Serial_Instrument
     End Enum
-    Public Enum DVRContolModes
+    Public Enum DVRControlModes
         VacuumOnly
         PressureOnly
         VacuumAndPressure
@@ -193,7 +193,7 @@ Public Class InfinityDef
     End Structure
 
     Public Structure MyDVRData
-        Public ControlMode As DVRContolModes
+        Public ControlMode As DVRControlModes
         Public SetATMtoZero As Boolean
     End Structure
 
@@ -937,11 +937,11 @@ Public Class InfinityDef
             Else
                 Configuration.DVRData.SetATMtoZero = False
             End If
-            Configuration.DVRData.ControlMode = DVRContolModes.VacuumOnly
+            Configuration.DVRData.ControlMode = DVRControlModes.VacuumOnly
             MaskByte = MaskByte << 1
-            If TestByte And MaskByte Then Configuration.DVRData.ControlMode = DVRContolModes.PressureOnly
+            If TestByte And MaskByte Then Configuration.DVRData.ControlMode = DVRControlModes.PressureOnly
             MaskByte = MaskByte << 1
-            If TestByte And MaskByte Then Configuration.DVRData.ControlMode = DVRContolModes.VacuumAndPressure
+            If TestByte And MaskByte Then Configuration.DVRData.ControlMode = DVRControlModes.VacuumAndPressure
             MaskByte = MaskByte << 1
             If TestByte And MaskByte Then
                 CJCisonPic = True
@@ -1069,7 +1069,7 @@ Public Class InfinityDef
                 Configuration.PWMData(x).Frequency = "2.44 kHz (10 bits)"
             Next
             If Not DVR Is Nothing Then
-                Configuration.DVRData.ControlMode = DVRContolModes.VacuumOnly
+                Configuration.DVRData.ControlMode = DVRControlModes.VacuumOnly
                 Configuration.DVRData.SetATMtoZero = False
             End If
             If CJCisonPic Then
@@ -1321,10 +1321,10 @@ Public Class InfinityDef
             ' on PIC. PressureOnly with the CJC on the PIC gives 2 + 8 = 10, stored as Chr(45),
             ' "-".
             If Configuration.DVRData.SetATMtoZero Then MaskByte = 1
-            If Configuration.DVRData.ControlMode = DVRContolModes.PressureOnly Then
+            If Configuration.DVRData.ControlMode = DVRControlModes.PressureOnly Then
                 TestByte = 2
                 MaskByte = MaskByte Or TestByte
-            ElseIf Configuration.DVRData.ControlMode = DVRContolModes.VacuumAndPressure Then
+            ElseIf Configuration.DVRData.ControlMode = DVRControlModes.VacuumAndPressure Then
                 TestByte = 4
                 MaskByte = MaskByte Or TestByte
             Else

@@ -1357,7 +1357,7 @@ Public Module InstrumentDrivers
         ''' </summary>
         Private DartHasEncoder As Boolean
         ''' <summary>
-        ''' Checked before SetSpeed calls StartSitrrer.
+        ''' Checked before SetSpeed calls StartStirrer.
         ''' </summary>
         Private IsStarted As Boolean
         Private CommandReenteranceTime As DateTime
@@ -2162,11 +2162,11 @@ Public Module InstrumentDrivers
                         Else
                             reply = MyInf.SendSerialMessage(InfPort, "CAFRAMO 1540 OUT_SP_4 " + setpoint.ToString + Chr(10))
                         End If
-                        ' An "OK" reply triggers StartSitrrer whenever IsStarted is False.
-                        ' StartSitrrer's own result does not affect success.
+                        ' An "OK" reply triggers StartStirrer whenever IsStarted is False.
+                        ' StartStirrer's own result does not affect success.
                         If (reply.Contains("OK")) Then
                             If (Not IsStarted) Then
-                                StartSitrrer()
+                                StartStirrer()
                             End If
                             success = True
                             Inuse = True
@@ -2204,7 +2204,7 @@ Public Module InstrumentDrivers
         ''' containing "Transmission" gets a 7000 ms DelayMS before the next try, to let the drive
         ''' come up from a stopped state. All three tries run.
         ''' </summary>
-        Public Function StartSitrrer() As Boolean
+        Public Function StartStirrer() As Boolean
             Dim reply As String = ""
             Dim success As Boolean = False
 

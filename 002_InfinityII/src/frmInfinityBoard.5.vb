@@ -121,11 +121,11 @@ Partial Public Class frmInfinityBoard
                             dgvADC.Rows(8).Cells(11).Value = "Calibrate" ' Calibrate Command
                             Dim answer As String = InputBox("Enter Control Mode.  1= Pressure Only, 2=Vacuum Only, 3= Pressure && Vacuum.", "Control Mode", "2")
                             If answer = "1" Then
-                                MyInf.Configuration.DVRData.ControlMode = InfinityDef.DVRContolModes.PressureOnly
+                                MyInf.Configuration.DVRData.ControlMode = InfinityDef.DVRControlModes.PressureOnly
                             ElseIf answer = "3" Then
-                                MyInf.Configuration.DVRData.ControlMode = InfinityDef.DVRContolModes.VacuumAndPressure
+                                MyInf.Configuration.DVRData.ControlMode = InfinityDef.DVRControlModes.VacuumAndPressure
                             Else
-                                MyInf.Configuration.DVRData.ControlMode = InfinityDef.DVRContolModes.VacuumOnly
+                                MyInf.Configuration.DVRData.ControlMode = InfinityDef.DVRControlModes.VacuumOnly
                             End If
                             lsbPWM.SelectedIndex = 2     'Set the PWM to 1 Khz
                         End If
@@ -309,9 +309,9 @@ Partial Public Class frmInfinityBoard
     ' ************ The following items are related to the DVR-1000 Pressure Controller. *************
 
     Private Sub mnuShowDVRMode_Click(sender As Object, e As EventArgs) Handles mnuShowDVRMode.Click
-        If MyInf.DVR.ControlMode = BeltaNix.InfinityDef.DVRContolModes.VacuumOnly Then
+        If MyInf.DVR.ControlMode = BeltaNix.InfinityDef.DVRControlModes.VacuumOnly Then
             MessageBox.Show("Control mode is Vacuum output enabled." & vbCrLf & "Serial number is " & MyInf.SerialNumber, "Pressure Controller Configuration", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
-        ElseIf MyInf.DVR.ControlMode = BeltaNix.InfinityDef.DVRContolModes.PressureOnly Then
+        ElseIf MyInf.DVR.ControlMode = BeltaNix.InfinityDef.DVRControlModes.PressureOnly Then
             MessageBox.Show("Control mode is Pressure output enabled." & vbCrLf & "Serial number is " & MyInf.SerialNumber, "Pressure Controller Configuration", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
         Else
             MessageBox.Show("Control mode is Vacuum and Pressure outputs enabled." & vbCrLf & "Serial number is " & MyInf.SerialNumber, "Pressure Controller Configuration", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
@@ -322,14 +322,14 @@ Partial Public Class frmInfinityBoard
         Dim answer As String
         answer = InputBox("Enter operating mode.  1= Pressure only   2= Vacuum only    3= Vacuum and Pressure", "Software Configuration")
         If answer = "1" Then
-            MyInf.DVR.ControlMode = InfinityDef.DVRContolModes.PressureOnly
-            MyInf.Configuration.DVRData.ControlMode = InfinityDef.DVRContolModes.PressureOnly
+            MyInf.DVR.ControlMode = InfinityDef.DVRControlModes.PressureOnly
+            MyInf.Configuration.DVRData.ControlMode = InfinityDef.DVRControlModes.PressureOnly
         ElseIf answer = "2" Then
-            MyInf.DVR.ControlMode = InfinityDef.DVRContolModes.VacuumOnly
-            MyInf.Configuration.DVRData.ControlMode = InfinityDef.DVRContolModes.VacuumOnly
+            MyInf.DVR.ControlMode = InfinityDef.DVRControlModes.VacuumOnly
+            MyInf.Configuration.DVRData.ControlMode = InfinityDef.DVRControlModes.VacuumOnly
         ElseIf answer = "3" Then
-            MyInf.DVR.ControlMode = InfinityDef.DVRContolModes.VacuumAndPressure
-            MyInf.Configuration.DVRData.ControlMode = InfinityDef.DVRContolModes.VacuumAndPressure
+            MyInf.DVR.ControlMode = InfinityDef.DVRControlModes.VacuumAndPressure
+            MyInf.Configuration.DVRData.ControlMode = InfinityDef.DVRControlModes.VacuumAndPressure
         Else
             Exit Sub
         End If
@@ -350,14 +350,14 @@ Partial Public Class frmInfinityBoard
             Dim answer As String
             answer = InputBox("Enter operating mode.  1= Pressure only   2= Vacuum only    3= Vacuum and Pressure", "Software Configuration")
             If answer = "1" Then
-                MyInf.DVR.ControlMode = InfinityDef.DVRContolModes.PressureOnly
-                MyInf.Configuration.DVRData.ControlMode = InfinityDef.DVRContolModes.PressureOnly
+                MyInf.DVR.ControlMode = InfinityDef.DVRControlModes.PressureOnly
+                MyInf.Configuration.DVRData.ControlMode = InfinityDef.DVRControlModes.PressureOnly
             ElseIf answer = "2" Then
-                MyInf.DVR.ControlMode = InfinityDef.DVRContolModes.VacuumOnly
-                MyInf.Configuration.DVRData.ControlMode = InfinityDef.DVRContolModes.VacuumOnly
+                MyInf.DVR.ControlMode = InfinityDef.DVRControlModes.VacuumOnly
+                MyInf.Configuration.DVRData.ControlMode = InfinityDef.DVRControlModes.VacuumOnly
             ElseIf answer = "3" Then
-                MyInf.DVR.ControlMode = InfinityDef.DVRContolModes.VacuumAndPressure
-                MyInf.Configuration.DVRData.ControlMode = InfinityDef.DVRContolModes.VacuumAndPressure
+                MyInf.DVR.ControlMode = InfinityDef.DVRControlModes.VacuumAndPressure
+                MyInf.Configuration.DVRData.ControlMode = InfinityDef.DVRControlModes.VacuumAndPressure
             Else
                 Exit Sub
             End If
