@@ -42,24 +42,24 @@ Public Class CJCDef
     ''' hardware.
     ''' </summary>
     Function GetTemperature(Optional ByVal readImmediately As Boolean = False) As Double
-        Dim MyA As Integer
+        Dim counts As Integer
         If InfinityTestModeClass.InTestMode Then
             Return 23
         End If
         If readImmediately Or Now >= LastUpdateTime.AddMinutes(1) Then
             If CJCisonPic = False Then
-                MyA = Myinf.GetFastADC(FastChannel)
+                counts = Myinf.GetFastADC(FastChannel)
 
-                Data.Counts = MyA
+                Data.Counts = counts
                 ' ADC path: (counts - Offset) / Gain, using the channel's configuration. For
                 ' example, 5300 counts with Offset 300 and Gain 200 gives 25.
-                Data.Temperature = CDbl(MyA - Myinf.Configuration.ADCData(FastChannel).Offset) / CDbl(Myinf.Configuration.ADCData(FastChannel).Gain)
+                Data.Temperature = (counts - Myinf.Configuration.ADCData(FastChannel).Offset) / Myinf.Configuration.ADCData(FastChannel).Gain
                 LastUpdateTime = Now()
             Else
                 Dim cjcs As String = Myinf.SendLiteral("ADCJC")
                 ' The PIC reply is parsed with CDbl, so a non-numeric reply throws here.
                 ' Data.Counts is left unchanged on this path.
-                Data.Temperature = CDbl((CDbl(cjcs) - PicCJCcountsatzero) / PicCJCcountsPerDegC)
+                Data.Temperature = (CDbl(cjcs) - PicCJCcountsatzero) / PicCJCcountsPerDegC
                 LastUpdateTime = Now
             End If
         End If
@@ -95,7 +95,7 @@ Public Class CJCDef
         ' avg / 16 is floating division, so fractional counts survive. Example: a sum of 8192
         ' gives 512 counts, which is 2500 mV. At 25 °C and 10 mV/°C that drops to 2250 mV, which
         ' is 460.8 counts at zero.
-        PicCJCcountsatzero = CDbl(avg / 16) 'in counts
+        PicCJCcountsatzero = avg / 16 'in counts
 
         'convert from counts to milli v
         PicCJCcountsatzero = PicCJCcountsatzero * 5000.0 / 1024.0

@@ -226,13 +226,11 @@ Public Class DVRDef
     End Sub
 
     Public Function GetVacuumDACOutput() As Integer
-        Dim probedvalue As Integer
         If InfinityTestModeClass.InTestMode Then
             Return 1200
         End If
         ' DAC values are four times the PWM duty cycle on channel 4.
-        probedvalue = MyInf.GetPWMDutyCycle(4) * 4
-        Return probedvalue
+        Return MyInf.GetPWMDutyCycle(4) * 4
 
     End Function
     Public Sub SetVacuumDACOutput(ByVal value As Integer)
@@ -246,13 +244,11 @@ Public Class DVRDef
     End Sub
 
     Public Function GetPressureDACOutput() As Integer
-        Dim probedvalue As Integer
         If InfinityTestModeClass.InTestMode Then
             Return 1200
         End If
         ' The pressure DAC uses PWM channel 2 with the same x4 scaling as the vacuum DAC.
-        probedvalue = MyInf.GetPWMDutyCycle(2) * 4
-        Return probedvalue
+        Return MyInf.GetPWMDutyCycle(2) * 4
     End Function
 
     Public Sub SetPressureDACOutput(ByVal value As Integer)
@@ -339,7 +335,7 @@ Public Class DVRDef
             Return 1.0
         End If
         Try
-            mygain = CDbl(MyInf.GetPCAGain())
+            mygain = MyInf.GetPCAGain()
             mygain = mygain / 1000.0
         Catch ex As Exception
             ' Any failure reading or parsing the device gain returns 1, the same as test mode.

@@ -265,7 +265,7 @@ Public Class InfinityDef
     ''' </summary>
     Public Function TestCommunications() As Boolean
         Dim RetVal As Boolean
-        Dim Retries As Integer
+        Dim SavedReadTimeout As Integer
         Dim CloseWhenFinished As Boolean
 
         Try
@@ -275,10 +275,10 @@ Public Class InfinityDef
             Else
                 CloseWhenFinished = False
             End If
-            ' Retries holds the caller's ReadTimeout so it can be restored below. The 100 ms
-            ' timeout makes a silent or foreign port fail quickly, though SendMyCommand still
-            ' makes four tries with 200 ms pauses between them.
-            Retries = MyPort.ReadTimeout
+            ' SavedReadTimeout holds the caller's ReadTimeout so it can be restored below. The
+            ' 100 ms timeout makes a silent or foreign port fail quickly, though SendMyCommand
+            ' still makes four tries with 200 ms pauses between them.
+            SavedReadTimeout = MyPort.ReadTimeout
             MyPort.ReadTimeout = 100
             ' In test mode Send answers "5000.0", so this test is False, but IsPresent reports
             ' True in test mode anyway.
@@ -293,7 +293,7 @@ Public Class InfinityDef
                     MyPort.Close()
                 End If
             End If
-            MyPort.ReadTimeout = Retries
+            MyPort.ReadTimeout = SavedReadTimeout
         Catch ex As Exception
             If CloseWhenFinished = True Then MyPort.Close()
         End Try
@@ -426,13 +426,9 @@ Public Class InfinityDef
     ''' already exists does nothing.
     ''' </summary>
     Public Shared Sub StartDebugLogging()
-        Dim SW As IO.StreamWriter
-
         If DebugLogger.SW Is Nothing Then
-            SW = New IO.StreamWriter(Environment.GetFolderPath(Environment.SpecialFolder.Desktop) & "\Infinity_Debug_" & Now.Year.ToString & "_" & Now.Month.ToString & "_" & Now.Day.ToString & "_" & Now.Hour.ToString & "_" & Now.Minute.ToString & ".csv", True)
-            DebugLogger.SW = SW
+            DebugLogger.SW = New IO.StreamWriter(Environment.GetFolderPath(Environment.SpecialFolder.Desktop) & "\Infinity_Debug_" & Now.Year.ToString & "_" & Now.Month.ToString & "_" & Now.Day.ToString & "_" & Now.Hour.ToString & "_" & Now.Minute.ToString & ".csv", True)
             DebugLogger.DebugLoggingActive = True
-            SW = Nothing
         End If
     End Sub
     ''' <summary>
@@ -1848,15 +1844,15 @@ Public Class InfinityDef
     ''' be single digits to keep the later fields in place.
     ''' </summary>
     Public Sub SetFastADCconfig(ByVal fastInputChannel As Integer, ByVal useBuffer As Boolean, ByVal muxNegative As Integer, ByVal muxPositive As Integer, ByVal PGA_Gain As Integer, ByVal dataRate As Integer)
-        Dim Response As String
+        Dim command As String
 
         'Get the response for selecting an ADC input channel and the PGA gain
         If useBuffer Then
             'Buffer is valid input channels 0-7, input channel 8 is for the DVR and is not buffered
-            Response = "ADIC" & fastInputChannel.ToString & "1" & muxNegative.ToString & muxPositive.ToString & Format(PGA_Gain, "00")
+            command = "ADIC" & fastInputChannel.ToString & "1" & muxNegative.ToString & muxPositive.ToString & Format(PGA_Gain, "00")
 
         Else
-            Response = "ADIC" & fastInputChannel.ToString & "0" & muxNegative.ToString & muxPositive.ToString & Format(PGA_Gain, "00")
+            command = "ADIC" & fastInputChannel.ToString & "0" & muxNegative.ToString & muxPositive.ToString & Format(PGA_Gain, "00")
         End If
 
         ' Rates round up to the next supported value: 1 becomes 2, 20 becomes 25 and 31 becomes
@@ -1897,8 +1893,8 @@ Public Class InfinityDef
         Else
             dataRate = 60 'Probably never get here.
         End If
-        Response &= Format(dataRate, "00000")
-        SendMyCommand(Response)
+        command &= Format(dataRate, "00000")
+        SendMyCommand(command)
 
     End Sub
     ''' <summary>
@@ -1907,12 +1903,8 @@ Public Class InfinityDef
     ''' mode "5000.0" gives 5000.
     ''' </summary>
     Public Function GetFastADC(channel As Integer) As Integer
-        Dim Response As String
-
         Try
-            'Get the response for selecting an ADC input channel and the PGA gain
-            Response = "ADFI" & channel.ToString
-            GetFastADC = SendMyCommand(Response)
+            GetFastADC = SendMyCommand("ADFI" & channel.ToString)
 
         Catch ex As Exception
             If ex.Message = "User Requested Abort" Then Throw
@@ -1925,12 +1917,8 @@ Public Class InfinityDef
     ''' channel.
     ''' </summary>
     Public Function GetADC() As Integer
-        Dim Response As String
-
         Try
-            'Get the response for selecting an ADC input channel and the PGA gain
-            Response = "ADCNT"
-            GetADC = SendMyCommand(Response)
+            GetADC = SendMyCommand("ADCNT")
 
 
         Catch ex As Exception
@@ -2324,12 +2312,7 @@ Public Class InfinityDef
     ''' Returns the whole PINFO reply, the same text that TestCommunications searches for "MFC".
     ''' </summary>
     Public Function GetProductID() As String
-        Dim RetVal As String = ""
-        Dim command As String
-
-        command = "PINFO"
-        RetVal = SendMyCommand(command)
-        Return RetVal
+        Return SendMyCommand("PINFO")
     End Function
 #End Region
 
@@ -2482,10 +2465,7 @@ Public Class InfinityDef
         Return RetVal
     End Function
     Public Function ShowPCACalibrationData() As String
-        Dim Temp As String
-
-        Temp = SendMyCommand("PCACD")
-        Return Temp
+        Return SendMyCommand("PCACD")
     End Function
     ''' <summary>
     ''' Clamped to 0-4095 before sending. GetPCACrackValue reads it back with "PCACK" and no

@@ -2825,8 +2825,8 @@ Public Module InstrumentDrivers
                     ' GetSpeed and GetTorque send the same frame and read the same reply. The
                     ' reply is split on CR, and speed is taken from field 2.
                     If (reply(2) = "G" And reply(3) = "V") Then
-                        Dim RA() As String = reply.Split(Chr(13))
-                        success = CInt(RA(2))
+                        Dim fields() As String = reply.Split(Chr(13))
+                        success = CInt(fields(2))
                     Else
                         success = 0
                     End If
@@ -2844,11 +2844,11 @@ Public Module InstrumentDrivers
                     reply = MyPort.ReadLine()
                     ' A reply too short to index positions 2 and 3 throws, and the catch gives 0.
                     If (reply(2) = "G" And reply(3) = "V") Then
-                        Dim RA() As String = reply.Split(Chr(13))
+                        Dim fields() As String = reply.Split(Chr(13))
                         Dim temp As Double
                         ' Torque is taken from field 38 of the same CR-separated reply. A reply
                         ' with fewer than 39 fields throws and gives 0.
-                        temp = CDbl(RA(38))
+                        temp = CDbl(fields(38))
                         success = CInt(temp * 1000)
                     Else
                         success = 0

@@ -52,7 +52,7 @@ Public Class RTDDef
 
 
     Function GetTemperature() As Double
-        Dim MyA As Integer
+        Dim counts As Integer
         Dim tempvoltage As Double
         Dim rtdresistance As Double
         Static myindex As Integer = 0
@@ -68,12 +68,12 @@ Public Class RTDDef
             Return 0
         End If
 
-        MyA = Myinf.GetFastADC(FastChannel)
+        counts = Myinf.GetFastADC(FastChannel)
 
         ' Counts are negated and scaled to a voltage V. Then resistance R = (2.5 - V) / (V / drop
         ' resistance), and °C = (R - 1000) / 3.851 + ZeroOffset. Example: V = 1.2 with 1000 Ω
         ' gives R ≈ 1083.3 and about 21.64 °C.
-        tempvoltage = CDbl(-MyA) / 1677.7216 / CDbl(Myinf.Configuration.ADCData(FastChannel).PGAGain) / 1000.0
+        tempvoltage = -counts / InfinityDef.CountsPerMilliVolt / Myinf.Configuration.ADCData(FastChannel).PGAGain / 1000.0
 
         '2nd equation
         rtdresistance = (2.5 - tempvoltage) / (tempvoltage / MyDropResistance)

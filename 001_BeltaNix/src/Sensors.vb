@@ -193,7 +193,7 @@ Public Class ThermocoupleDef
             volts = GetVoltageFromTemperature(Myinf.CJC.GetTemperature(False), MyType)
             ' Counts are scaled by the fixed divisor and by the channel's PGA gain to get the
             ' measured voltage before compensation.
-            temp = counts / 1677.7216 / Myinf.Configuration.ADCData(FastChannel).PGAGain
+            temp = counts / InfinityDef.CountsPerMilliVolt / Myinf.Configuration.ADCData(FastChannel).PGAGain
             ' Offset is removed after compensation and Gain is applied after that, so here both
             ' act in the voltage domain, unlike the transducer where Offset is in counts;
             ' reordering these steps changes the calibration.
@@ -516,7 +516,7 @@ Public Class pHProbeDef
             RawADC = Myinf.GetFastADC(FastChannel)
             ' Voltage is stored before Gain is applied, so Data.Voltage holds the probe voltage
             ' without that calibration.
-            Reading = RawADC / 1677.7216 / Myinf.Configuration.ADCData(FastChannel).PGAGain
+            Reading = RawADC / InfinityDef.CountsPerMilliVolt / Myinf.Configuration.ADCData(FastChannel).PGAGain
             Data.Voltage = Reading
             Reading *= Myinf.Configuration.ADCData(FastChannel).Gain
             ' Slope per pH unit grows with temperature: at 25 it is 54.2 + 4.96 = 59.16, so a
@@ -554,7 +554,7 @@ Public Class pHProbeDef
         Else
             Dim cnts As Integer
             cnts = Myinf.GetFastADC(FastChannel)
-            Data.Voltage = cnts / 1677.7216 / Myinf.Configuration.ADCData(FastChannel).PGAGain
+            Data.Voltage = cnts / InfinityDef.CountsPerMilliVolt / Myinf.Configuration.ADCData(FastChannel).PGAGain
         End If
         Return Data.Voltage
     End Function
