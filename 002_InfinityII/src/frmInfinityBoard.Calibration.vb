@@ -78,7 +78,7 @@ Partial Public Class frmInfinityBoard
             ' z is the averaged 0.0C reading in millivolts, computed from the ADC count, the fixed
             ' scale constant and the channel's PGA gain. It is reused below as the zero baseline
             ' for the high-temperature read.
-            z = ADCvalue1 / 1677.7216 / MyInf.Configuration.ADCData(fastChannel).PGAGain
+            z = ADCvalue1 / InfinityDef.CountsPerMilliVolt / MyInf.Configuration.ADCData(fastChannel).PGAGain
 
             'Find current CJC value on PIC
             cjc = MyInf.CJC.GetTemperature(False)
@@ -115,7 +115,7 @@ Partial Public Class frmInfinityBoard
 
             ' Same averaging and scaling as the first read. Subtracting z then leaves only the
             ' millivolt change between the two calibrator settings.
-            mv = ADCvalue1 / 1677.7216 / MyInf.Configuration.ADCData(fastChannel).PGAGain
+            mv = ADCvalue1 / InfinityDef.CountsPerMilliVolt / MyInf.Configuration.ADCData(fastChannel).PGAGain
 
             'Calculate the voltage at the high temp
             mv = mv - z
@@ -197,7 +197,7 @@ Partial Public Class frmInfinityBoard
         Do Until ContinueStep = True
             Do Until ContinueStep = True
                 ADCvalue1 = MyInf.GetFastADC(fastChannel)
-                valmV1 = ADCvalue1 / 1677.7216 / MyInf.Configuration.ADCData(fastChannel).PGAGain
+                valmV1 = ADCvalue1 / InfinityDef.CountsPerMilliVolt / MyInf.Configuration.ADCData(fastChannel).PGAGain
                 txbpHMillivolts.Text = Format(valmV1, "0.00")
                 GeneralCode.DelayMS(100)
             Loop
@@ -220,7 +220,7 @@ Partial Public Class frmInfinityBoard
         ADCvalue1 = (ADCvalue1 + 16) \ 32
 
         'Get the 1st millivoltage measurement
-        valmV1 = ADCvalue1 / 1677.7216 / MyInf.Configuration.ADCData(fastChannel).PGAGain
+        valmV1 = ADCvalue1 / InfinityDef.CountsPerMilliVolt / MyInf.Configuration.ADCData(fastChannel).PGAGain
 
         ' [m * t + b] * [ 7 - pH ] gives mV for pH7 at temp =t and pH = pH1
         ' mV = [ (54.2 + 0.1984 * t) ] * [ 7 - pH ]
@@ -239,7 +239,7 @@ Partial Public Class frmInfinityBoard
         Do Until ContinueStep = True
             Do Until ContinueStep = True
                 ADCvalue2 = MyInf.GetFastADC(fastChannel)
-                valmV2 = ADCvalue2 / 1677.7216 / MyInf.Configuration.ADCData(fastChannel).PGAGain
+                valmV2 = ADCvalue2 / InfinityDef.CountsPerMilliVolt / MyInf.Configuration.ADCData(fastChannel).PGAGain
                 txbpHMillivolts.Text = Format(valmV2, "0.00")
                 GeneralCode.DelayMS(100)
             Loop
@@ -267,7 +267,7 @@ Partial Public Class frmInfinityBoard
         ADCvalue1 = (ADCvalue1 + 16) \ 32
 
         'Get the 2nd millivoltage measurement
-        valmV2 = ADCvalue1 / 1677.7216 / MyInf.Configuration.ADCData(fastChannel).PGAGain
+        valmV2 = ADCvalue1 / InfinityDef.CountsPerMilliVolt / MyInf.Configuration.ADCData(fastChannel).PGAGain
         Dim mV7_2 As Double
         ' The second expected value uses the slope at the second buffer's temperature.
         mV7_2 = (7 - valpH2) * (54.2 + 0.1984 * pHTemp2)
@@ -791,7 +791,7 @@ Partial Public Class frmInfinityBoard
         ' Row 8 holds the optional DVR-family channel. A stored model byte outside 0–2 triggers
         ' the prompt.
         If dgvADC.Rows(8).Cells(0).Value.ToString.Contains("DVR") Then
-            answer = CStr(MyInf.ReadMemoryChar(255, False))
+            answer = MyInf.ReadMemoryChar(255, False)
             If GeneralCode.IsInteger(answer, 0, 2, 0) = False Then
                 ' The user's 1/2/3 is written as model 0/1/2. Any other reply writes nothing.
                 answer = InputBox("Specify the Model number of the controller." & vbCrLf & "1= DVR1000     2= DPR1100,     3=DDR1200", "Infinity Pressure Controller", "1")

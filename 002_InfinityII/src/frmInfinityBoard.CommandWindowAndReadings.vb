@@ -18,31 +18,31 @@ Partial Public Class frmInfinityBoard
     End Structure
 
     Private Sub pbxVacUp_Click(sender As Object, e As EventArgs) Handles pbxVacUp.Click
-        Dim Val As Integer = CInt(Conversion.Val(txbVacPWM.Text)) + 50
-        Val = EnforceLimits(Val, 0, 4095)
-        txbVacPWM.Text = Val.ToString
-        MyInf.DVR.SetVacuumDACOutput(Val)
+        Dim value As Integer = CInt(Val(txbVacPWM.Text)) + 50
+        value = EnforceLimits(value, 0, 4095)
+        txbVacPWM.Text = value.ToString
+        MyInf.DVR.SetVacuumDACOutput(value)
     End Sub
 
     Private Sub pbxVacDown_Click(sender As Object, e As EventArgs) Handles pbxVacDown.Click
-        Dim Val As Integer = CInt(Conversion.Val(txbVacPWM.Text)) - 50
-        Val = EnforceLimits(Val, 0, 4095)
-        txbVacPWM.Text = Val.ToString
-        MyInf.DVR.SetVacuumDACOutput(Val)
+        Dim value As Integer = CInt(Val(txbVacPWM.Text)) - 50
+        value = EnforceLimits(value, 0, 4095)
+        txbVacPWM.Text = value.ToString
+        MyInf.DVR.SetVacuumDACOutput(value)
     End Sub
 
     Private Sub pbxPressUp_Click(sender As Object, e As EventArgs) Handles pbxPressUp.Click
-        Dim Val As Integer = CInt(Conversion.Val(txbPressPWM.Text)) + 50
-        Val = EnforceLimits(Val, 0, 4095)
-        txbPressPWM.Text = Val.ToString
-        MyInf.DVR.SetPressureDACOutput(Val)
+        Dim value As Integer = CInt(Val(txbPressPWM.Text)) + 50
+        value = EnforceLimits(value, 0, 4095)
+        txbPressPWM.Text = value.ToString
+        MyInf.DVR.SetPressureDACOutput(value)
     End Sub
 
     Private Sub pbxPressDown_Click(sender As Object, e As EventArgs) Handles pbxPressDown.Click
-        Dim Val As Integer = CInt(Conversion.Val(txbPressPWM.Text)) - 50
-        Val = EnforceLimits(Val, 0, 4095)
-        txbPressPWM.Text = Val.ToString
-        MyInf.DVR.SetPressureDACOutput(Val)
+        Dim value As Integer = CInt(Val(txbPressPWM.Text)) - 50
+        value = EnforceLimits(value, 0, 4095)
+        txbPressPWM.Text = value.ToString
+        MyInf.DVR.SetPressureDACOutput(value)
     End Sub
 
     Private Sub mnuOpenCMD_Click(sender As Object, e As EventArgs) Handles mnuOpenCMD.Click
@@ -151,7 +151,7 @@ Partial Public Class frmInfinityBoard
         ' Because the variable is Static, its value survives between clicks. The first click
         ' therefore always starts polling.
         Static Toggle As Boolean = True
-        Dim Val As Double
+        Dim reading As Double
         If Toggle Then
             Toggle = False
         Else
@@ -188,8 +188,8 @@ Partial Public Class frmInfinityBoard
                 ' The thermocouple channel is read from the combo box on every pass. Its own panel
                 ' stays enabled, so choosing another channel while the loop runs switches the
                 ' reading.
-                Val = MyInf.Thermocouple(cbxTCRead.SelectedIndex).GetTemperature()
-                txbReadTC.Text = Format(Val, "0.00")
+                reading = MyInf.Thermocouple(cbxTCRead.SelectedIndex).GetTemperature()
+                txbReadTC.Text = Format(reading, "0.00")
                 ' Roughly 300 ms pass between reads, so the display refreshes about three times a
                 ' second.
                 DelayMS(300)
@@ -206,7 +206,7 @@ Partial Public Class frmInfinityBoard
     ''' </summary>
     Private Sub btnReadpH_Click(sender As Object, e As EventArgs) Handles btnReadpH.Click
         Static Toggle As Boolean = True
-        Dim Val As Double
+        Dim reading As Double
         If Toggle Then
             Toggle = False
         Else
@@ -236,8 +236,8 @@ Partial Public Class frmInfinityBoard
             Do Until Toggle
                 ' The probe index is read again on every pass, so changing the selection while the
                 ' loop runs changes the probe being read.
-                Val = MyInf.pHProbe(cbxpHRead.SelectedIndex).GetpH(25)
-                txbReadpH.Text = Format(Val, "0.000")
+                reading = MyInf.pHProbe(cbxpHRead.SelectedIndex).GetpH(25)
+                txbReadpH.Text = Format(reading, "0.000")
                 DelayMS(300)
             Loop
         Catch ex As Exception
@@ -252,7 +252,7 @@ Partial Public Class frmInfinityBoard
     ''' </summary>
     Private Sub btnReadCJC_Click(sender As Object, e As EventArgs) Handles btnReadCJC.Click
         Static Toggle As Boolean = True
-        Dim Val As Double
+        Dim reading As Double
         If Toggle Then
             Toggle = False
         Else
@@ -280,8 +280,8 @@ Partial Public Class frmInfinityBoard
         Try
             Do Until Toggle
                 ' The CJC reading is shown to two decimals.
-                Val = MyInf.CJC.GetTemperature(True)
-                txbReadCJC.Text = Format(Val, "0.00")
+                reading = MyInf.CJC.GetTemperature(True)
+                txbReadCJC.Text = Format(reading, "0.00")
                 DelayMS(300)
             Loop
         Catch ex As Exception
@@ -296,7 +296,7 @@ Partial Public Class frmInfinityBoard
     ''' </summary>
     Private Sub btnReadPressure_Click(sender As Object, e As EventArgs) Handles btnReadPressure.Click
         Static Toggle As Boolean = True
-        Dim Val As Double
+        Dim reading As Double
         If Toggle Then
             Toggle = False
         Else
@@ -325,8 +325,8 @@ Partial Public Class frmInfinityBoard
             Do Until Toggle
                 ' GetPressure is also polled by the DVR sensor button. Because each loop disables
                 ' the other panel, the two never poll at the same time.
-                Val = MyInf.DVR.GetPressure()
-                txbReadPressure.Text = Format(Val, "0.00")
+                reading = MyInf.DVR.GetPressure()
+                txbReadPressure.Text = Format(reading, "0.00")
                 DelayMS(300)
             Loop
         Catch ex As Exception
@@ -340,7 +340,7 @@ Partial Public Class frmInfinityBoard
     ''' </summary>
     Private Sub btnReadRTD_Click(sender As Object, e As EventArgs) Handles btnReadRTD.Click
         Static Toggle As Boolean = True
-        Dim Val As Double
+        Dim reading As Double
         If Toggle Then
             Toggle = False
         Else
@@ -368,8 +368,8 @@ Partial Public Class frmInfinityBoard
         Try
             Do Until Toggle
                 ' The channel index is read again on every pass, as with the thermocouple.
-                Val = MyInf.RTD(cbxRTD.SelectedIndex).GetTemperature()
-                txbReadRTD.Text = Format(Val, "0.00")
+                reading = MyInf.RTD(cbxRTD.SelectedIndex).GetTemperature()
+                txbReadRTD.Text = Format(reading, "0.00")
                 DelayMS(300)
             Loop
         Catch ex As Exception
@@ -384,7 +384,7 @@ Partial Public Class frmInfinityBoard
     ''' </summary>
     Private Sub btnReadVoltage_Click(sender As Object, e As EventArgs) Handles btnReadVoltage.Click
         Static Toggle As Boolean = True
-        Dim Val As Double
+        Dim reading As Double
         Dim Index As Integer
         If Toggle Then
             Toggle = False
@@ -423,9 +423,9 @@ Partial Public Class frmInfinityBoard
         End If
         Try
             Do Until Toggle
-                Val = MyInf.Voltage(Index).GetVoltage()
+                reading = MyInf.Voltage(Index).GetVoltage()
                 ' Voltage is shown to four decimals, more than any other reading here.
-                txbReadVoltage.Text = Format(Val, "0.0000")
+                txbReadVoltage.Text = Format(reading, "0.0000")
                 DelayMS(300)
             Loop
         Catch ex As Exception
@@ -440,7 +440,7 @@ Partial Public Class frmInfinityBoard
     ''' </summary>
     Private Sub btnReadDVRSensor_Click(sender As Object, e As EventArgs) Handles btnReadDVRSensor.Click
         Static Toggle As Boolean = True
-        Dim Val As Double
+        Dim reading As Double
         If Toggle Then
             Toggle = False
         Else
@@ -467,12 +467,12 @@ Partial Public Class frmInfinityBoard
         btnReadDVRSensor.BackColor = Color.Salmon
         Try
             Do Until Toggle
-                Val = MyInf.DVR.GetPressure()
+                reading = MyInf.DVR.GetPressure()
                 ' The reading is converted from PSI to mmHg and then 760 is added. A reading that
                 ' converts to 0 mmHg therefore shows as 760.0, and one that converts to -100 shows
                 ' as 660.0.
-                Val = MyInf.DVR.ConvertFromPSI(Val, InfinityDef.PressureUnits.Torr) + 760
-                txbDVRValue.Text = Format(Val, "0.0")
+                reading = MyInf.DVR.ConvertFromPSI(reading, InfinityDef.PressureUnits.Torr) + 760
+                txbDVRValue.Text = Format(reading, "0.0")
                 DelayMS(300)
             Loop
         Catch ex As Exception

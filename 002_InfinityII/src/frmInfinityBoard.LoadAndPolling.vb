@@ -4,7 +4,7 @@ Partial Public Class frmInfinityBoard
     Inherits System.Windows.Forms.Form
 
 
-    Private Sub frmInfinity_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub frmInfinityBoard_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Me.Text = "Infinity Input/Output Board Configuration.    Serial Number : " & MyInf.SerialNumber
         Dim i As Integer
 
@@ -310,7 +310,7 @@ Partial Public Class frmInfinityBoard
             Me.ReadAnalogInputs()
             ' Calibration runs inside this call. Its wait loops keep the timer stopped, so the
             ' live voltages do not update during calibration.
-            If SerialRequests.RequestLoaded Then Me.ServiceSerialRequestes()
+            If SerialRequests.RequestLoaded Then Me.ServiceSerialRequests()
             MyTimer.Start()
         Catch ex As Exception
             If IsDisposed Then Exit Sub
@@ -398,7 +398,7 @@ Partial Public Class frmInfinityBoard
     ''' same request again, even while calibration is blocking. Request types other than these two
     ''' are left loaded and are never serviced.
     ''' </summary>
-    Public Sub ServiceSerialRequestes()
+    Public Sub ServiceSerialRequests()
         If SerialRequests.RequestType = SerialStates.UploadDACValues Then
             SerialRequests.RequestLoaded = False
             ServiceDACUpload()
@@ -524,7 +524,7 @@ Partial Public Class frmInfinityBoard
                 ' The entered temperature is scaled into counts. For example, 25.0 at gain 1 gives
                 ' 25 × 10 × 1677.7216 = 419430.4. The offset is the averaged count minus that
                 ' value, and the gain is set to a fixed value times the PGA gain.
-                ReadingValue = (CDbl(txbCJCCalibrate.Text)) * 10 * 1677.7216 * MyInf.Configuration.ADCData(MyInf.CJC.FastChannel).PGAGain
+                ReadingValue = CDbl(txbCJCCalibrate.Text) * 10 * InfinityDef.CountsPerMilliVolt * MyInf.Configuration.ADCData(MyInf.CJC.FastChannel).PGAGain
                 MyInf.Configuration.ADCData(MyInf.CJC.FastChannel).Offset = counts - ReadingValue
                 MyInf.Configuration.ADCData(MyInf.CJC.FastChannel).Gain = 16777.216 * MyInf.Configuration.ADCData(MyInf.CJC.FastChannel).PGAGain
                 ' The calibration is saved at once. The PIC path leaves storing to the CJC object.
