@@ -2,28 +2,28 @@ Public Class frmLogin
     Private Users(47, 1) As String
     Private TotalUsers As Integer
     Private ChangesWereMade As Boolean
-    Private DeleteingUser As Boolean
+    Private DeletingUser As Boolean
     Private Sub frmLogin_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        Dim tmp As String
-        Dim Pass As Integer
+        Dim usersText As String
+        Dim length As Integer
         TotalUsers = 0
         ChangesWereMade = False
-        DeleteingUser = False
+        DeletingUser = False
         'First thing to do is get list of users and push it to the users array
-        tmp = ReadTextFile(frmMain.DefaultPath & "\Users.txt")
-        If tmp.Length() > 5 Then
-            tmp = Decript(tmp)
+        usersText = ReadTextFile(frmMain.DefaultPath & "\Users.txt")
+        If usersText.Length() > 5 Then
+            usersText = Decrypt(usersText)
             cbxUser.BeginUpdate()
             Try
                 For U As Integer = 0 To 47
-                    If tmp.Length > 2 Then
-                        Pass = CType(tmp.Substring(0, 2), Integer)
-                        Users(U, 0) = tmp.Substring(2, Pass)
-                        tmp = tmp.Substring(Pass + 2)
-                        Pass = CType(tmp.Substring(0, 2), Integer)
-                        Users(U, 1) = tmp.Substring(2, Pass)
+                    If usersText.Length > 2 Then
+                        length = CType(usersText.Substring(0, 2), Integer)
+                        Users(U, 0) = usersText.Substring(2, length)
+                        usersText = usersText.Substring(length + 2)
+                        length = CType(usersText.Substring(0, 2), Integer)
+                        Users(U, 1) = usersText.Substring(2, length)
                         cbxUser.Items.Add(Users(U, 0))
-                        tmp = tmp.Substring(Pass + 2)
+                        usersText = usersText.Substring(length + 2)
                         TotalUsers += 1
                     Else
                         Exit For
@@ -46,8 +46,8 @@ Public Class frmLogin
     Private Sub OK_Click(sender As Object, e As EventArgs) Handles btnOK.Click
         Dim Done As Boolean
         Done = False
-        If DeleteingUser Then
-            DeleteingUser = False
+        If DeletingUser Then
+            DeletingUser = False
             If cbxUser.SelectedIndex >= 0 AndAlso Users(cbxUser.SelectedIndex, 1) = txbPassword.Text Then
                 ChangesWereMade = True
                 Users(cbxUser.SelectedIndex, 0) = ""
@@ -80,16 +80,16 @@ Public Class frmLogin
         If Done Then Me.Close()
     End Sub
     Public Sub SaveChanges()
-        Dim tmp As String = ""
-        Dim pass1, Pass2 As Integer
+        Dim usersText As String = ""
+        Dim nameLength, passwordLength As Integer
         For U As Integer = 0 To TotalUsers - 1
-            pass1 = Users(U, 0).Length
-            Pass2 = Users(U, 1).Length
-            tmp &= Format(pass1, "00") & Users(U, 0) &
-                Format(Pass2, "00") & Users(U, 1)
+            nameLength = Users(U, 0).Length
+            passwordLength = Users(U, 1).Length
+            usersText &= Format(nameLength, "00") & Users(U, 0) &
+                Format(passwordLength, "00") & Users(U, 1)
         Next
-        tmp = Encript(tmp)
-        WriteTextFile(frmMain.DefaultPath & "\Users.txt", tmp, True, False)
+        usersText = Encrypt(usersText)
+        WriteTextFile(frmMain.DefaultPath & "\Users.txt", usersText, True, False)
     End Sub
     Public Sub RepackUsers()
         For i As Integer = 0 To TotalUsers - 1
@@ -129,14 +129,14 @@ Public Class frmLogin
             Me.Size = New Size(422, 261)
         End If
     End Sub
-    Public Function Encript(ByVal thisString As String) As String
+    Public Function Encrypt(ByVal thisString As String) As String
         Dim simpleTripleDes As Simple3Des
         simpleTripleDes = New Simple3Des("ENCRYPTION_KEY_PLACEHOLDER")
         Dim cipherText As String = simpleTripleDes.EncryptData(thisString)
         'This is encrypted the text is then written to the file.
         Return cipherText
     End Function
-    Public Function Decript(ByVal thisString As String) As String
+    Public Function Decrypt(ByVal thisString As String) As String
         Dim simpleTripleDes As Simple3Des
         simpleTripleDes = New Simple3Des("ENCRYPTION_KEY_PLACEHOLDER")
         Dim plainText As String = ""
@@ -152,7 +152,7 @@ Public Class frmLogin
         btnOK.Text = "Delete User"
         btnOK.BackColor = Color.Red
         btnOK.ForeColor = Color.White
-        DeleteingUser = True
+        DeletingUser = True
         MessageBox.Show("Select the user to delete, enter the user password, then click the Delete button.", "Delete User", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
     End Sub
 End Class
