@@ -100,7 +100,7 @@ Partial Public Class frmInfinityBoard
                     Application.DoEvents()
                 Loop
                 ContinueStep = False
-                If GeneralCode.IsDouble(txbTCCalibrate.Text) = True Then Exit Do
+                If GeneralFunctions.IsDouble(txbTCCalibrate.Text) = True Then Exit Do
                 MessageBox.Show("You must enter the calibrator's temperature in degrees C.", "Missing Information", MessageBoxButtons.OK, MessageBoxIcon.Stop, MessageBoxDefaultButton.Button1)
             Loop
             btnTCRead.Visible = False
@@ -142,16 +142,16 @@ Partial Public Class frmInfinityBoard
         ' any numeric offset typed in txbTCOffset and refreshes about every 100 ms until Exit sets
         ' ContinueStep.
         Do Until ContinueStep = True
-            If GeneralCode.IsDouble(txbTCOffset.Text, Double.MinValue, Double.MaxValue) = True Then
+            If GeneralFunctions.IsDouble(txbTCOffset.Text, Double.MinValue, Double.MaxValue) = True Then
                 txbTCValue.Text = Format(MyInf.Thermocouple(element).GetTemperature - CDbl(txbTCOffset.Text), "")
             Else
                 txbTCValue.Text = Format(MyInf.Thermocouple(element).GetTemperature(), "")
             End If
-            GeneralCode.DelayMS(100)
+            GeneralFunctions.DelayMS(100)
         Loop
         ContinueStep = False
         ' A non-numeric offset box leaves the stored ZeroOffset unchanged.
-        If GeneralCode.IsDouble(txbTCOffset.Text, Double.MinValue, Double.MaxValue) = True Then
+        If GeneralFunctions.IsDouble(txbTCOffset.Text, Double.MinValue, Double.MaxValue) = True Then
             MyInf.Configuration.ADCData(fastChannel).ZeroOffset = CDbl(txbTCOffset.Text)
         End If
 
@@ -199,11 +199,11 @@ Partial Public Class frmInfinityBoard
                 ADCvalue1 = MyInf.GetFastADC(fastChannel)
                 valmV1 = ADCvalue1 / InfinityDef.CountsPerMilliVolt / MyInf.Configuration.ADCData(fastChannel).PGAGain
                 txbpHMillivolts.Text = Format(valmV1, "0.00")
-                GeneralCode.DelayMS(100)
+                GeneralFunctions.DelayMS(100)
             Loop
             ContinueStep = False
             ' And (not AndAlso) evaluates both IsDouble calls. Both must pass to leave the loop.
-            If (GeneralCode.IsDouble(txbpHCalibrate.Text, 0.5, 13.5) = True) And (GeneralCode.IsDouble(txbpHTemperature.Text, 0.0, 75.0) = True) Then Exit Do
+            If (GeneralFunctions.IsDouble(txbpHCalibrate.Text, 0.5, 13.5) = True) And (GeneralFunctions.IsDouble(txbpHTemperature.Text, 0.0, 75.0) = True) Then Exit Do
             MessageBox.Show("You must enter the value of the pH buffer (Range: 0.5 to 13.5) and the temperature of the buffer (Range: 0 to 75C).", "Missing Information", MessageBoxButtons.OK, MessageBoxIcon.Stop, MessageBoxDefaultButton.Button1)
         Loop
         valpH1 = CDbl(txbpHCalibrate.Text)
@@ -241,10 +241,10 @@ Partial Public Class frmInfinityBoard
                 ADCvalue2 = MyInf.GetFastADC(fastChannel)
                 valmV2 = ADCvalue2 / InfinityDef.CountsPerMilliVolt / MyInf.Configuration.ADCData(fastChannel).PGAGain
                 txbpHMillivolts.Text = Format(valmV2, "0.00")
-                GeneralCode.DelayMS(100)
+                GeneralFunctions.DelayMS(100)
             Loop
             ContinueStep = False
-            If (GeneralCode.IsDouble(txbpHCalibrate.Text, 0.5, 13.5) = True) And (GeneralCode.IsDouble(txbpHTemperature.Text, 0.0, 75.0) = True) Then Exit Do
+            If (GeneralFunctions.IsDouble(txbpHCalibrate.Text, 0.5, 13.5) = True) And (GeneralFunctions.IsDouble(txbpHTemperature.Text, 0.0, 75.0) = True) Then Exit Do
             MessageBox.Show("You must enter the value of the pH buffer (Range: 0.5 to 13.5) and the temperature of the buffer (Range: 0 to 75C).", "Missing Information", MessageBoxButtons.OK, MessageBoxIcon.Stop, MessageBoxDefaultButton.Button1)
         Loop
         valpH2 = CDbl(txbpHCalibrate.Text)
@@ -295,7 +295,7 @@ Partial Public Class frmInfinityBoard
             valpH1 = MyInf.pHProbe(element).GetpH(pHTemp1)
             txbpHCalibrate.Text = Format(valpH1, "0.00")
             txbpHMillivolts.Text = Format((7.0 - valpH1) * (54.2 + 0.1984 * pHTemp1), "0.00")
-            GeneralCode.DelayMS(100)
+            GeneralFunctions.DelayMS(100)
         Loop
         ContinueStep = False
         SaveConfiguration()
@@ -330,7 +330,7 @@ Partial Public Class frmInfinityBoard
                 Application.DoEvents()
             Loop
             ContinueStep = False
-            If txbCalibrateXducerActual.Text = "Atm" Or GeneralCode.IsDouble(txbCalibrateXducerActual.Text) Then Exit Do
+            If txbCalibrateXducerActual.Text = "Atm" Or GeneralFunctions.IsDouble(txbCalibrateXducerActual.Text) Then Exit Do
             MessageBox.Show("You must enter the actual pressure.", "Missing Information", MessageBoxButtons.OK, MessageBoxIcon.Stop, MessageBoxDefaultButton.Button1)
         Loop
         ' "Atm" (set by the Absolute/Gage radio handler) means atmospheric, so the low point is
@@ -358,7 +358,7 @@ Partial Public Class frmInfinityBoard
                 Application.DoEvents()
             Loop
             ContinueStep = False
-            If GeneralCode.IsDouble(txbCalibrateXducerActual.Text) Then Exit Do
+            If GeneralFunctions.IsDouble(txbCalibrateXducerActual.Text) Then Exit Do
             MessageBox.Show("You must enter the actual pressure.", "Missing Information", MessageBoxButtons.OK, MessageBoxIcon.Stop, MessageBoxDefaultButton.Button1)
         Loop
         ' The gage choice is saved, so the next calibration starts with the same choice.
@@ -388,7 +388,7 @@ Partial Public Class frmInfinityBoard
         Do Until ContinueStep = True
             minval = MyInf.Transducer(element).GetPressure()
             txbCalibrateXducerActual.Text = Format(minval, "0.000")
-            GeneralCode.DelayMS(100)
+            GeneralFunctions.DelayMS(100)
         Loop
         ContinueStep = False
         SaveConfiguration()
@@ -421,7 +421,7 @@ Partial Public Class frmInfinityBoard
                 Application.DoEvents()
             Loop
             ContinueStep = False
-            If GeneralCode.IsDouble(txbCalibrateVoltage.Text, Double.MinValue, Double.MaxValue) = True Then Exit Do
+            If GeneralFunctions.IsDouble(txbCalibrateVoltage.Text, Double.MinValue, Double.MaxValue) = True Then Exit Do
             MessageBox.Show("You must enter a value for the input voltage in units of Volts.", "Missing Information", MessageBoxButtons.OK, MessageBoxIcon.Stop, MessageBoxDefaultButton.Button1)
         Loop
 
@@ -443,7 +443,7 @@ Partial Public Class frmInfinityBoard
                 Application.DoEvents()
             Loop
             ContinueStep = False
-            If GeneralCode.IsDouble(txbCalibrateVoltage.Text, Double.MinValue, Double.MaxValue) = True Then Exit Do
+            If GeneralFunctions.IsDouble(txbCalibrateVoltage.Text, Double.MinValue, Double.MaxValue) = True Then Exit Do
             MessageBox.Show("You must enter a value for the input voltage in units of Volts.", "Missing Information", MessageBoxButtons.OK, MessageBoxIcon.Stop, MessageBoxDefaultButton.Button1)
         Loop
 
@@ -467,7 +467,7 @@ Partial Public Class frmInfinityBoard
         Do Until ContinueStep = True
             minvoltage = MyInf.Voltage(element).GetVoltage
             txbCalibrateVoltage.Text = Format(minvoltage, "0.000000")
-            GeneralCode.DelayMS(100)
+            GeneralFunctions.DelayMS(100)
         Loop
         ContinueStep = False
         SaveConfiguration()
@@ -495,7 +495,7 @@ Partial Public Class frmInfinityBoard
                 Application.DoEvents()
             Loop
             ContinueStep = False
-            If GeneralCode.IsDouble(txbCalibrateRTD.Text, 0.001, Double.MaxValue) = True Then Exit Do
+            If GeneralFunctions.IsDouble(txbCalibrateRTD.Text, 0.001, Double.MaxValue) = True Then Exit Do
             MessageBox.Show("You must enter the resistance of the reference resistor in ohms.", "Missing Information", MessageBoxButtons.OK, MessageBoxIcon.Stop, MessageBoxDefaultButton.Button1)
         Loop
 
@@ -514,7 +514,7 @@ Partial Public Class frmInfinityBoard
         lblInstruction.Text = "Calibration storred.  To exit, click the Exit button."
         Do Until ContinueStep = True
             txbCalibrateRTDTemp.Text = Format(MyInf.RTD(element).GetTemperature(), "0.00")
-            GeneralCode.DelayMS(100)
+            GeneralFunctions.DelayMS(100)
         Loop
         ContinueStep = False
         gbxCalibrateRTD.Visible = False
@@ -543,7 +543,7 @@ Partial Public Class frmInfinityBoard
                 Application.DoEvents()
             Loop
             ContinueStep = False
-            If GeneralCode.IsDouble(txbCalibrateDVRMin.Text) And GeneralCode.IsDouble(txbCalibrateDVRMax.Text) And GeneralCode.IsDouble(txbCalibrateDVRValue.Text) Then Exit Do
+            If GeneralFunctions.IsDouble(txbCalibrateDVRMin.Text) And GeneralFunctions.IsDouble(txbCalibrateDVRMax.Text) And GeneralFunctions.IsDouble(txbCalibrateDVRValue.Text) Then Exit Do
             MessageBox.Show("You must enter the pressure range and the actual pressure in PSI.", "Missing Information", MessageBoxButtons.OK, MessageBoxIcon.Stop, MessageBoxDefaultButton.Button1)
         Loop
         If rdoCalibrateDVRGage.Checked Then atm = 14.695951182
@@ -558,7 +558,7 @@ Partial Public Class frmInfinityBoard
                 Application.DoEvents()
             Loop
             ContinueStep = False
-            If GeneralCode.IsDouble(txbCalibrateDVRValue.Text) And GeneralCode.IsDouble(txbCalibrateDVRHysteresis.Text, 0.0, 6.5) Then Exit Do
+            If GeneralFunctions.IsDouble(txbCalibrateDVRValue.Text) And GeneralFunctions.IsDouble(txbCalibrateDVRHysteresis.Text, 0.0, 6.5) Then Exit Do
             MessageBox.Show("You must enter the actual pressure in PSI, and a hysteresis from 0 to 6.5 PSI.", "Missing Information", MessageBoxButtons.OK, MessageBoxIcon.Stop, MessageBoxDefaultButton.Button1)
         Loop
         btnCalibrateDVRRead.Visible = False
@@ -577,7 +577,7 @@ Partial Public Class frmInfinityBoard
         ' The board reads gauge PSI; it is shown the way the pressures were entered.
         Do Until ContinueStep = True
             txbCalibrateDVRValue.Text = Format(MyInf.DVR.GetPressure() + 14.695951182 - atm, "0.000")
-            GeneralCode.DelayMS(100)
+            GeneralFunctions.DelayMS(100)
         Loop
         ContinueStep = False
         SaveConfiguration()
@@ -608,7 +608,7 @@ Partial Public Class frmInfinityBoard
             Loop
             ContinueStep = False
             ' Rejects negative or non-numeric input, then waits for Read again.
-            If GeneralCode.IsDouble(txbCalibrationCurrent.Text, 0.0, Double.MaxValue) = True Then Exit Do
+            If GeneralFunctions.IsDouble(txbCalibrationCurrent.Text, 0.0, Double.MaxValue) = True Then Exit Do
             MessageBox.Show("You must enter the value of the input current.  The input current must be 0.0 or a positive number.", "Missing Information", MessageBoxButtons.OK, MessageBoxIcon.Stop, MessageBoxDefaultButton.Button1)
         Loop
 
@@ -628,7 +628,7 @@ Partial Public Class frmInfinityBoard
                 Application.DoEvents()
             Loop
             ContinueStep = False
-            If GeneralCode.IsDouble(txbCalibrationCurrent.Text, 0.001, Double.MaxValue) = True Then Exit Do
+            If GeneralFunctions.IsDouble(txbCalibrationCurrent.Text, 0.001, Double.MaxValue) = True Then Exit Do
             MessageBox.Show("You must enter the value of the input current.  The input current must be greater than 0.0 milliamps.", "Missing Information", MessageBoxButtons.OK, MessageBoxIcon.Stop, MessageBoxDefaultButton.Button1)
         Loop
 
@@ -651,7 +651,7 @@ Partial Public Class frmInfinityBoard
         Do Until ContinueStep = True
             mincurrent = MyInf.Current(element).GetMilliAmps
             txbCalibrationCurrent.Text = Format(mincurrent, "0.000")
-            GeneralCode.DelayMS(100)
+            GeneralFunctions.DelayMS(100)
         Loop
         ContinueStep = False
         SaveConfiguration()
@@ -780,10 +780,10 @@ Partial Public Class frmInfinityBoard
         answer = MyInf.SerialNumber
         ' The serial number must be a 5-digit integer (10000–99999). The prompt repeats until
         ' valid. A cancelled InputBox returns an empty string and so prompts again.
-        If GeneralCode.IsInteger(answer, 10000, 99999, 0) = False Then
+        If GeneralFunctions.IsInteger(answer, 10000, 99999, 0) = False Then
             Do
                 answer = InputBox("Enter the serial number of the controller.", "Controller Serial Number")
-                If GeneralCode.IsInteger(answer, 10000, 99999, 0) = True Then Exit Do
+                If GeneralFunctions.IsInteger(answer, 10000, 99999, 0) = True Then Exit Do
             Loop
             MyInf.WriteSerialNumber(answer)
         End If
@@ -792,7 +792,7 @@ Partial Public Class frmInfinityBoard
         ' the prompt.
         If dgvADC.Rows(8).Cells(0).Value.ToString.Contains("DVR") Then
             answer = MyInf.ReadMemoryChar(255, False)
-            If GeneralCode.IsInteger(answer, 0, 2, 0) = False Then
+            If GeneralFunctions.IsInteger(answer, 0, 2, 0) = False Then
                 ' The user's 1/2/3 is written as model 0/1/2. Any other reply writes nothing.
                 answer = InputBox("Specify the Model number of the controller." & vbCrLf & "1= DVR1000     2= DPR1100,     3=DDR1200", "Infinity Pressure Controller", "1")
                 If answer = "1" Then
@@ -888,7 +888,7 @@ Partial Public Class frmInfinityBoard
         If e.ColumnIndex <> 1 Then Exit Sub
         Dim s As String
         s = dgvPWM.Rows(e.RowIndex).Cells(1).Value.ToString
-        If GeneralCode.IsInteger(s, 0, 1023, 0) = False Then Exit Sub
+        If GeneralFunctions.IsInteger(s, 0, 1023, 0) = False Then Exit Sub
 
         RemoveHandler dgvPWM.CellValueChanged, AddressOf dgvPWM_CellValueChanged
         dgvPWM.EndEdit()
