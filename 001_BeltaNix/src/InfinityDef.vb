@@ -1111,12 +1111,10 @@ Public Class InfinityDef
                 ' below leaves byte 1 from the previous block.
                 If Configuration.ADCData(x).Installed = True Then MaskByte = 1
                 If Configuration.ADCData(x).Inuse = True Then
-                    TestByte = 2
-                    MaskByte = MaskByte Or TestByte
+                    MaskByte = MaskByte Or 2
                 End If
                 If Configuration.ADCData(x).BufferEnabled = True Then
-                    TestByte = 4
-                    MaskByte = MaskByte Or TestByte
+                    MaskByte = MaskByte Or 4
                 End If
                 Data16(0) = Chr(MaskByte + 35)
 
@@ -1318,17 +1316,14 @@ Public Class InfinityDef
             ' "-".
             If Configuration.DVRData.SetATMtoZero Then MaskByte = 1
             If Configuration.DVRData.ControlMode = DVRControlModes.PressureOnly Then
-                TestByte = 2
-                MaskByte = MaskByte Or TestByte
+                MaskByte = MaskByte Or 2
             ElseIf Configuration.DVRData.ControlMode = DVRControlModes.VacuumAndPressure Then
-                TestByte = 4
-                MaskByte = MaskByte Or TestByte
+                MaskByte = MaskByte Or 4
             Else
-                'DVR Mode is "Vacuum Only" so there is no TestByte value
+                'DVR Mode is "Vacuum Only" so there is no mode bit
             End If
             If CJCisonPic = True Then
-                TestByte = 8
-                MaskByte = MaskByte Or TestByte
+                MaskByte = MaskByte Or 8
             End If
 
             Data16(8) = Chr(MaskByte + 35)
@@ -1488,7 +1483,6 @@ Public Class InfinityDef
     Public Sub WriteCalibrationData(ByVal channel As Integer)
         Dim Data16(15) As Char
         Dim MaskByte As Byte
-        Dim TestByte As Byte
         Dim x As Integer
         Dim Decimalflag As Boolean
         Dim Temp As String
@@ -1503,12 +1497,10 @@ Public Class InfinityDef
         MaskByte = 0
         If Configuration.ADCData(channel).Installed = True Then MaskByte = 1
         If Configuration.ADCData(channel).Inuse = True Then
-            TestByte = 2
-            MaskByte = MaskByte Or TestByte
+            MaskByte = MaskByte Or 2
         End If
         If Configuration.ADCData(channel).BufferEnabled = True Then
-            TestByte = 4
-            MaskByte = MaskByte Or TestByte
+            MaskByte = MaskByte Or 4
         End If
         Data16(0) = Chr(MaskByte + 35)
 
